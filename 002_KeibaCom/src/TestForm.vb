@@ -19,7 +19,7 @@ Public Class TestForm
             .konyuKin = 100
             .kaime = "08"
         End With
-        Dim ret As Boolean = umacaObj.UmacaTohyo("test", "20240106", "06", "11", "1", Kaime, loginInfo)
+        umacaObj.UmacaTohyo("test", "20240106", "06", "11", "1", Kaime, loginInfo)
     End Sub
 
     Private Sub BtnSmappy_Click(sender As Object, e As EventArgs) Handles BtnSmappy.Click
@@ -35,7 +35,7 @@ Public Class TestForm
             .konyuKin = 100
             .kaime = ""
         End With
-        Dim qr As String = smappyObj.GetQRCode("test", "20240106", "06", "10", "1", Kaime)
+        smappyObj.GetQRCode("test", "20240106", "06", "10", "1", Kaime)
 
     End Sub
 

@@ -34,6 +34,7 @@ Public Class DBAccessCourse
                             '削除区分がオンの場合、レコード削除をする
                             If TypeChangeCom.byte2str(pbyteData, 3, 1) = "0" Then
                                 da.DeleteCommand = DBManager.GetSqlDeleteCommand(dbcon, DBManager.TABLE_COURSE, DBManager.COL_COURSE)
+                                dt.Rows(0).Delete()
                                 da.Update(dt)
                             Else
                                 'テーブルに登録された日付が同じかより新しい場合はUPDATEする

@@ -26,6 +26,7 @@ Public Class DBAccessHanshoku
                             '削除区分がオンの場合、レコード削除をする
                             If TypeChangeCom.byte2str(pbyteData, 3, 1) = "0" Then
                                 da.DeleteCommand = DBManager.GetSqlDeleteCommand(dbcon, DBManager.TABLE_HANSHOKU, DBManager.COL_HANSHOKU)
+                                dt.Rows(0).Delete()
                                 da.Update(dt)
                             Else
                                 'テーブルに登録された日付が同じかより新しい場合はUPDATEする

@@ -65,6 +65,7 @@ Public Class DBAccessRace
                             'データ区分が"0"は該当行を削除
                             If TypeChangeCom.byte2str(pbyteData, 3, 1) = "0" Then
                                 daDB.DeleteCommand = DBManager.GetSqlDeleteCommand(cnDB, DBManager.TABLE_RACE, DBManager.COL_RACE)
+                                dt.Rows(0).Delete()
                                 daDB.Update(dt)
                             Else
                                 'Updateの設定

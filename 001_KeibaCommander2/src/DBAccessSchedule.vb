@@ -55,6 +55,7 @@ Public Class DBAccessSchedule
                             'データ区分が"0"は該当行を削除
                             If TypeChangeCom.byte2str(pbyteData, 3, 1) = "0" Then
                                 daDB.DeleteCommand = DBManager.GetSqlDeleteCommand(cnDB, DBManager.TABLE_SCHEDULE, DBManager.COL_SCHEDULE)
+                                dt.Rows(0).Delete()
                                 daDB.Update(dt)
                             Else
                                 'Updateの設定

@@ -37,6 +37,7 @@ Public Class DBAccessUma
                             'データ区分が"0"は該当行を削除
                             If TypeChangeCom.byte2str(pbyteData, 3, 1) = "0" Then
                                 daDB.DeleteCommand = DBManager.GetSqlDeleteCommand(cnDB, DBManager.TABLE_UMA, DBManager.COL_UMA)
+                                dt.Rows(0).Delete()
                                 daDB.Update(dt)
                             Else
                                 'Updateの設定

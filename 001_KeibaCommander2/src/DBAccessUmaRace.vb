@@ -58,6 +58,7 @@ Public Class DBAccessUmaRace
                                 '中止の場合
                                 'レコードを削除
                                 da.DeleteCommand = DBManager.GetSqlDeleteCommand(cn, DBManager.TABLE_UMA_RACE, DBManager.COL_UMA_RACE)
+                                ds.Rows(0).Delete()
                                 da.Update(ds)
                             Else
                                 '中止以外の場合

@@ -763,7 +763,7 @@ Module DBManager
         {"0", "KaimeKumi3", "TEXT", "NULL", ""},
         {"0", "ChoseimaeKonyuOdds", "REAL", "NULL", ""},
         {"0", "ChoseiatoKonyuOdds", "REAL", "NULL", ""},
-        {"0", "KonyuKin", "REAL", "NULL", ""},
+        {"0", "Toshikin", "REAL", "NULL", ""},
         {"0", "PatternNo", "TEXT", "NULL", ""}
     }
     ''' <summary>手動購入時のレースごとの推移を格納する</summary>

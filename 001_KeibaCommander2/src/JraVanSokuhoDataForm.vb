@@ -247,7 +247,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub
@@ -451,7 +451,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub
@@ -549,7 +549,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub
@@ -654,7 +654,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub
@@ -802,7 +802,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub
@@ -1136,7 +1136,7 @@ Friend Class JraVanSokuhoDataForm
                         MessageBox.Show(JraVan.GetJVOpenError(Ret), APP_TITLE, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         If Ret = -301 OrElse Ret = -302 OrElse Ret = -303 Then   '要ﾊﾟｽﾜｰﾄﾞ設定（UmaConn)
-                            WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
+                            WebCom.WebNavigate1(JRA_VAN_KEY_SETUP_URL)    'パスワードのセットアップ用URLを開く
                             End
                         End If
                         Exit Sub

@@ -179,7 +179,7 @@ Partial Friend Class KaimeAddForm
 							_Addkaime(Cnt).kaime = kaime
 							' The odds text is taken from _OddsMoji by bet type, so it must have
 							' an entry for type 6 here and type 8 in the three-horse methods.
-							_Addkaime(Cnt).choseimaeKonyuOdds = GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
+							_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 						End If
 					Next loopCNt2
 
@@ -384,7 +384,7 @@ Partial Friend Class KaimeAddForm
 
 									kaime = umaban1 & umaban2 & umaban3 '買い目を求める
 									_Addkaime(Cnt).kaime = kaime
-									_Addkaime(Cnt).choseimaeKonyuOdds = GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
+									_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 								End If
 							Next loopCNt3
 						End If
@@ -569,7 +569,7 @@ Partial Friend Class KaimeAddForm
 
 							kaime = umaban1 & umaban2 '買い目を求める
 							_Addkaime(Cnt).kaime = kaime
-							_Addkaime(Cnt).choseimaeKonyuOdds = GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
+							_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 						End If
 					Next loopCNt2
 
@@ -765,7 +765,7 @@ Partial Friend Class KaimeAddForm
 									_Addkaime(Cnt).kaime = kaime
 									' GetOddsValue runs once per bet, 272 times for one axis in an
 									' 18-horse race.
-									_Addkaime(Cnt).choseimaeKonyuOdds = GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
+									_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 
 								End If
 							Next loopCnt3
@@ -949,7 +949,7 @@ Partial Friend Class KaimeAddForm
 
 						kaime = umaban1 & umaban2 '買い目を求める
 						_Addkaime(Cnt).kaime = kaime
-						_Addkaime(Cnt).choseimaeKonyuOdds = GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
+						_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 
 					End If
 

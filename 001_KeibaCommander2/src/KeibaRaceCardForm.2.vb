@@ -136,7 +136,7 @@ Partial Friend Class KeibaRaceCardForm
         Me.Icon = Global.KeibaCommander2.My.Resources.softicon
 
         'フォームのタイトルを設定
-        Me.Text = Mid(_Kaisaibi, 1, 4) & "年" & Mid(_Kaisaibi, 5, 2) & "月" & Mid(_Kaisaibi, 7, 2) & "日 " & GetKaijyoName(_KaijyoNo) & " " & _RaceNo & "R"
+        Me.Text = Mid(_Kaisaibi, 1, 4) & "年" & Mid(_Kaisaibi, 5, 2) & "月" & Mid(_Kaisaibi, 7, 2) & "日 " & KeibaInfo.GetKaijyoName(_KaijyoNo) & " " & _RaceNo & "R"
 
         '背景イメージを設定
         Me.BackgroundImage = My.Resources.titleBack3

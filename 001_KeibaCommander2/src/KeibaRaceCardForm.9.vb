@@ -425,27 +425,27 @@ Partial Class KeibaRaceCardForm
 
                 If col >= 1 AndAlso col <= 8 Then
                     _KaimeSort = 1
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 ElseIf col = 9 Then
                     _KaimeSort = 2
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 ElseIf col = 10 Then
                     _KaimeSort = 3
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 ElseIf col = 11 Then
                     _KaimeSort = 4
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 ElseIf col = 13 OrElse col = 14 Then
                     _KaimeSort = 5
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 ElseIf col = 15 Then
                     _KaimeSort = 10
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
                     KaimeSet()
                 End If
 
@@ -458,7 +458,7 @@ Partial Class KeibaRaceCardForm
                     ' runs first. The reload is sorted again with the remembered _KaimeSort, so
                     ' the order the user chose survives.
                     _Kaime = GetKaime(_Kaisaibi, _KaijyoNo, _RaceNo)
-                    _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                    _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
 
                     Call KaimeSet()
                     Call KaimeTotalSet()
@@ -479,7 +479,7 @@ Partial Class KeibaRaceCardForm
 
                             Call KaimeRecord()
                             _Kaime = GetKaime(_Kaisaibi, _KaijyoNo, _RaceNo)
-                            _Kaime = GetSortKaime(_KaimeSort, _Kaime)
+                            _Kaime = KaimeCom.GetSortKaime(_KaimeSort, _Kaime)
 
                             Call KaimeSet()
                             Call KaimeTotalSet()

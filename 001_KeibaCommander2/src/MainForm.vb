@@ -172,7 +172,7 @@ Partial Friend Class MainForm
     Private _Col3RTHaraimodoshiNinki As Integer = 17
     Private _Col3RTHyosu As Integer = 18
 
-    Private _AxJVLink As JVLink
+    Private _AxJVLink As New JVLink
 
 
     Private Sub ClearKaijyoInfo()
@@ -635,17 +635,17 @@ Partial Friend Class MainForm
                             nRaceNo = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!raceNo)
                             With _RaceInfo(nCnt)
                                 .kaijyoNo = nKaijyoNo
-                                .kaijyoName = GetKaijyoName(nKaijyoNo)
+                                .kaijyoName = KeibaInfo.GetKaijyoName(nKaijyoNo)
                                 .raceNo = nRaceNo
                                 .kyosoMeiHondai = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoMeiHondai)
                                 .kyosoMeiRyakusho10 = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoMeiRyakusho10)
                                 .kyosoMeiRyakusho6 = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoMeiRyakusho6)
                                 .kyosoMeiRyakusho3 = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoMeiRyakusho3)
                                 .gradeCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!GradeCD)
-                                .gradeName = GetGradeNameCompact(.gradeCD)
+                                .gradeName = KeibaInfo.GetGradeNameCompact(.gradeCD)
                                 .kyosoShubetuCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoShubetuCD)
                                 .jyuryoShubetsuCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!JyuryoShubetsuCD)
-                                .jyuryoShubetsuName = GetJyuryoName(.jyuryoShubetsuCD)
+                                .jyuryoShubetsuName = KeibaInfo.GetJyuryoName(.jyuryoShubetsuCD)
                                 .kyosoKigoCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoKigoCD)
                                 .TorokuTosu = TypeChangeCom.DBNull2Int(nTable.Rows(ii)!TorokuTosu)
                                 .ShussoTosu = TypeChangeCom.DBNull2Int(nTable.Rows(ii)!ShussoTosu)
@@ -659,7 +659,7 @@ Partial Friend Class MainForm
                                 .kyosoJyokenCDSaijyakunen = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!KyosoJyokenCDSaijyakunen)
                                 .kyori = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!Kyori)
                                 .trackCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!TrackCD)
-                                .trackShubetsuName = GetTrackName("4", .trackCD)
+                                .trackShubetsuName = KeibaInfo.GetTrackName("4", .trackCD)
                                 .tenkoCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!TenkoCD)
                                 .shibaBabaCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!ShibaBabaCD)
                                 .dirtBabaCD = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!DirtBabaCD)
@@ -668,13 +668,14 @@ Partial Friend Class MainForm
                                 If .kyosoMeiRyakusho10 <> "" Then
                                     .raceName = .kyosoMeiRyakusho10
                                 Else
-                                    .raceName = GetSyubetuName2(.kyosoShubetuCD) + " " + GetJyokenName3(.kyosoJyokenCDSaijyakunen)
+                                    .raceName = KeibaInfo.GetSyubetuName2(.kyosoShubetuCD) + " " + KeibaInfo.GetJyokenName3(.kyosoJyokenCDSaijyakunen)
 
                                 End If
 
                                 '払戻
                                 If TypeChangeCom.DBNull2Str(nTable.Rows(ii)!DataKbn) = "9" Then
                                     '中止
+                                    _RaceInfo(nCnt).chushiFlg = "1"
                                     _RaceInfo(nCnt).kekka1Kaime = "中止"
                                     _RaceInfo(nCnt).kekka1Harai = "-"
                                     _RaceInfo(nCnt).kekka1Ninki = "-"
@@ -785,7 +786,7 @@ Partial Friend Class MainForm
                                             .hassoTime = TypeChangeCom.DBNull2Str(nTable.Rows(ii)!HassoTime)
                                         End If
                                         Dim nDeadLine As String
-                                        nDeadLine = GetDeadLineHHMM(_RaceInfo(nCnt).hassoTime)
+                                        nDeadLine = KeibaInfo.GetDeadLineHHMM(_RaceInfo(nCnt).hassoTime)
 
                                         ' denwaShimekiri is the date (yyyyMMdd) followed by the
                                         ' deadline (HHMM), 12 characters in all. Characters 9-10
@@ -859,11 +860,11 @@ Partial Friend Class MainForm
                                     ' Substring(1, 2), so both places must keep this format.
                                     ' Schedule rows with a DataKbn other than 1, 2, 3 or 9 get no
                                     ' node.
-                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, GetKaijyoName(nKaijyoNo), 0, 1)
+                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, KeibaInfo.GetKaijyoName(nKaijyoNo), 0, 1)
                                 Case "3"
-                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, GetKaijyoName(nKaijyoNo) + "(終了)", 0, 1)
+                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, KeibaInfo.GetKaijyoName(nKaijyoNo) + "(終了)", 0, 1)
                                 Case "9"
-                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, GetKaijyoName(nKaijyoNo) + "(中止)", 0, 1)
+                                    nNodeTop = tvwKaijyo.Nodes.Find("r", True)(0).Nodes.Add("k" + nKaijyoNo, KeibaInfo.GetKaijyoName(nKaijyoNo) + "(中止)", 0, 1)
                             End Select
                         Next
                     End Using

@@ -17,7 +17,7 @@ Friend Class UserInfoRegistrationForm
         LblUserNameTitle.Left = LblMailAddressTitle.Left
 
         ' Pre-fills the stored user ID, or leaves it blank when none is stored.
-        TxtMailAddress.Text = GetCurrentUserRegistry(REG_SECURITY_SUBKEY, "LicenseUserID", "")
+        TxtMailAddress.Text = RegistryUserCom.GetCurrentUserRegistry(REG_SECURITY_SUBKEY, "LicenseUserID", "")
         TxtMailAddress.MaxLength = 64
         TxtUserName.Clear()
         TxtUserName.MaxLength = 64

@@ -75,16 +75,16 @@ Friend Class ZandakaForm
 
             ' The label text is stored exactly as shown, with separators and unit, for example
             ' "12,000 円". ReadZandaka puts it back without parsing.
-            SaveCurrentUserRegistry("Zandaka", "RuikeiKonyuKin", LblInfoValue1_1.Text)
-            SaveCurrentUserRegistry("Zandaka", "RuikeiHaraimodoshi", LblInfoValue1_2.Text)
-            SaveCurrentUserRegistry("Zandaka", "RuikeiShushi", LblInfoValue1_3.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "RuikeiKonyuKin", LblInfoValue1_1.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "RuikeiHaraimodoshi", LblInfoValue1_2.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "RuikeiShushi", LblInfoValue1_3.Text)
 
-            SaveCurrentUserRegistry("Zandaka", "KonyuKin", LblInfoValue2_1.Text)
-            SaveCurrentUserRegistry("Zandaka", "Haraimodoshi", LblInfoValue2_2.Text)
-            SaveCurrentUserRegistry("Zandaka", "Shushi", LblInfoValue2_3.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "KonyuKin", LblInfoValue2_1.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "Haraimodoshi", LblInfoValue2_2.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "Shushi", LblInfoValue2_3.Text)
 
-            SaveCurrentUserRegistry("Zandaka", "KonyuKanoKensu", LblInfoValue4.Text)
-            SaveCurrentUserRegistry("Zandaka", "KonyuGendoKin", LblInfoValue5.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "KonyuKanoKensu", LblInfoValue4.Text)
+            RegistryCom.SaveCurrentUserRegistry("Zandaka", "KonyuGendoKin", LblInfoValue5.Text)
 
         Catch ex As Exception
             ExceptionProcess(ex)
@@ -100,14 +100,14 @@ Friend Class ZandakaForm
 
             ' These defaults match what BtnClear writes, so a never-saved account and a cleared
             ' one look the same.
-            LblInfoValue1_1.Text = GetCurrentUserRegistry("Zandaka", "RuikeiKonyuKin", "0 円")
-            LblInfoValue1_2.Text = GetCurrentUserRegistry("Zandaka", "RuikeiHaraimodoshi", "0 円")
-            LblInfoValue1_3.Text = GetCurrentUserRegistry("Zandaka", "RuikeiShushi", "0 円")
-            LblInfoValue2_1.Text = GetCurrentUserRegistry("Zandaka", "KonyuKin", "0 円")
-            LblInfoValue2_2.Text = GetCurrentUserRegistry("Zandaka", "Haraimodoshi", "0 円")
-            LblInfoValue2_3.Text = GetCurrentUserRegistry("Zandaka", "Shushi", "0 円")
-            LblInfoValue4.Text = GetCurrentUserRegistry("Zandaka", "KonyuKanoKensu", "0 件")
-            LblInfoValue5.Text = GetCurrentUserRegistry("Zandaka", "KonyuGendoKin", "0 円")
+            LblInfoValue1_1.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "RuikeiKonyuKin", "0 円")
+            LblInfoValue1_2.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "RuikeiHaraimodoshi", "0 円")
+            LblInfoValue1_3.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "RuikeiShushi", "0 円")
+            LblInfoValue2_1.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "KonyuKin", "0 円")
+            LblInfoValue2_2.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "Haraimodoshi", "0 円")
+            LblInfoValue2_3.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "Shushi", "0 円")
+            LblInfoValue4.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "KonyuKanoKensu", "0 件")
+            LblInfoValue5.Text = RegistryCom.GetCurrentUserRegistry("Zandaka", "KonyuGendoKin", "0 円")
 
         Catch ex As Exception
             ExceptionProcess(ex)
@@ -147,21 +147,21 @@ Friend Class ZandakaForm
             Dim vTemp As String = "1"
             ' Only "2" or "3" selects another login slot. Any other stored value, or none, keeps
             ' slot "1".
-            If GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "1" Then
+            If RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "1" Then
                 vTemp = "1"
-            ElseIf GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "2" Then
+            ElseIf RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "2" Then
                 vTemp = "2"
-            ElseIf GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "3" Then
+            ElseIf RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "LoginInfo", "1") = "3" Then
                 vTemp = "3"
             End If
 
             Dim pLoginInfo As KeibaCom.IPAT.LoginInfoStruct
             ' A missing value in the chosen slot becomes an empty string and is passed on
             ' unchecked.
-            pLoginInfo.netId = GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "NetId" & vTemp, "")
-            pLoginInfo.kanyuNo = GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "KanyuNo" & vTemp, "")
-            pLoginInfo.anshoNo = GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "AnshoNo" & vTemp, "")
-            pLoginInfo.p_arsNo = GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "P_ArsNo" & vTemp, "")
+            pLoginInfo.netId = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "NetId" & vTemp, "")
+            pLoginInfo.kanyuNo = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "KanyuNo" & vTemp, "")
+            pLoginInfo.anshoNo = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "AnshoNo" & vTemp, "")
+            pLoginInfo.p_arsNo = RegistryCom.GetCurrentUserRegistry(REG_LOGIN_SUBKEY, "P_ArsNo" & vTemp, "")
 
             ' Any exception from here on is shown in a message box rather than going to
             ' ExceptionProcess.

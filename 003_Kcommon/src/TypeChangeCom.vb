@@ -17,10 +17,12 @@ Public Class TypeChangeCom
     End Function
 
     ''' <summary>
-    ''' Shift-JIS text of bytes pPos to pPos + pLen - 1 (pPos is 1-based), untrimmed.
+    ''' Shift-JIS text of bytes pPos to pPos + pLen - 1 (pPos is 1-based), untrimmed. Bytes past the
+    ''' end are left out, so an empty odds text reads "" at every position.
     ''' </summary>
     Public Shared Function byte2str(pByte As Byte(), pPos As Integer, pLen As Integer) As String
-        Return SJIS.GetString(pByte, pPos - 1, pLen)
+        If pPos > pByte.Length Then Return ""
+        Return SJIS.GetString(pByte, pPos - 1, Math.Min(pLen, pByte.Length - pPos + 1))
     End Function
 
     Public Shared Function byte2Int(pByte As Byte(), pPos As Integer, pLen As Integer) As Integer

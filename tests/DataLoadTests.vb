@@ -61,6 +61,7 @@ Public Class DataLoadTests
             OnUi(body)
         Finally
             Registry.SetValue(key, "SavePath", old)
+            If Directory.Exists(_Save) Then Directory.Delete(_Save, True)
         End Try
     End Sub
 
@@ -383,6 +384,7 @@ Public Class DataLoadTests
             Assert.Equal("http://www.jra.go.jp/", File.ReadAllText(bin & "/url").Trim())
         Finally
             Environment.SetEnvironmentVariable("PATH", oldPath)
+            Directory.Delete(bin, True)
         End Try
     End Sub
 

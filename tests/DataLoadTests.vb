@@ -163,7 +163,7 @@ Public Class DataLoadTests
 
     <Fact>
     Public Sub RaceList_ShowsDeadlinesResultsAndRowColoursWithTheCancelledRace()
-        ' Deadlines at 00:00 (past), 00:01 (past), 23:56 (cancelled), 23:58 (ahead until 23:53).
+        ' Deadlines at 00:00 (past), 00:01 (past), 23:56 (cancelled), 23:58 (ahead).
         WithSavePath(
             Sub()
                 Using f = OpenMain()
@@ -174,8 +174,11 @@ Public Class DataLoadTests
                     Assert.Equal({"350円", "", "", ""}, Column(f, 12))
                     Assert.Equal({"03-01-05", "", "中止", ""}, Column(f, 15))
                     Assert.Equal({"12,340円", "", "", ""}, Column(f, 16))
-                    Assert.Equal({"Big.TimeOver.Center", "Big.TimeOver.Center", "Big.TimeCancel.Center", "Big.TimeBefore.Center"},
-                                 Enumerable.Range(2, 4).Select(Function(r) g.GetCellStyle(r, 0).Name))
+                    ' Near midnight the clock passes 23:58 or has not reached 00:01, so the colours are checked between.
+                    If Now.TimeOfDay > New TimeSpan(0, 10, 0) AndAlso Now.TimeOfDay < New TimeSpan(23, 45, 0) Then
+                        Assert.Equal({"Big.TimeOver.Center", "Big.TimeOver.Center", "Big.TimeCancel.Center", "Big.TimeBefore.Center"},
+                                     Enumerable.Range(2, 4).Select(Function(r) g.GetCellStyle(r, 0).Name))
+                    End If
                 End Using
             End Sub)
     End Sub

@@ -16,7 +16,8 @@
 ' then Stop(). All answers are status 200 (404 for unknown paths) with bodies in EUC-JP.
 '
 ' Error codes of its own (JSON erc with erm): 901 session unknown or values not matching,
-' 902 a malformed or empty slot list, 903 tinp differs from the total the server counts.
+' 902 a malformed or empty slot list, 903 tinp differs from the total the server counts. The
+' combination count behind each total is KeibaCom's own IPAT.GetTensu.
 Imports System.Collections.Generic
 Imports System.Net
 Imports System.Text
@@ -68,12 +69,7 @@ Public Class BettingSiteServer
     Private _thread As Thread
     Private _receipt As Integer = 1000
     Private Shared ReadOnly _rng As New Random()
-
-    Public Sub New(port As Integer, ipat As IEnumerable(Of IpatAccount), umaca As IEnumerable(Of UmacaAccount))
-        Me.Port = port
-        If ipat IsNot Nothing Then IpatAccounts.AddRange(ipat)
-        If umaca IsNot Nothing Then UmacaAccounts.AddRange(umaca)
-    End Sub
+    Private Shared ReadOnly _Ipat As New KeibaCom.IPAT(0)   ' only its GetTensu, the count the code sends totals by
 
     ''' <summary>Same argument forms as the command line after the port.</summary>
     Public Sub New(port As Integer, ParamArray specs() As String)
@@ -102,18 +98,6 @@ Public Class BettingSiteServer
             End SyncLock
         End Get
     End Property
-
-    Public Function IpatBalance(inetId As String) As Long
-        SyncLock _lock
-            Return IpatAccounts.Find(Function(a) a.InetId = inetId).Balance
-        End SyncLock
-    End Function
-
-    Public Function UmacaBalance(cardNo As String) As Long
-        SyncLock _lock
-            Return UmacaAccounts.Find(Function(a) a.CardNo = cardNo).Balance
-        End SyncLock
-    End Function
 
     Public Sub Start()
         _listener = New HttpListener()
@@ -172,7 +156,7 @@ Public Class BettingSiteServer
                 Case "/2017/pw_890_i.cgi" : text = IpatLogin(f) : json = True
                 Case "/2017/pw_892_i.cgi" : text = IpatBalancePage(f) : json = True
                 Case "/2017/pw_891_i.cgi" : text = IpatVote(f) : json = True
-                Case "/sp/umaca/", "/sp/umaca/index.cgi" : text = UmacaTop()
+                Case "/sp/umaca/" : text = UmacaTop()
                 Case "/sp/umaca/pw_732_i.cgi" : text = UmacaLogin(f)
                 Case "/sp/umaca/pw_740_i.cgi", "/sp/umaca/pw_741_i.cgi", "/sp/umaca/pw_742_i.cgi"
                     text = UmacaVote(f, path.Substring(path.Length - 9, 3))
@@ -441,9 +425,9 @@ Public Class BettingSiteServer
     ''' system, weekday (1 digit each), race (1 hex), course (1 hex); before them "10", then for IPAT
     ''' the Houshiki digit and slot-1 as 2 hex digits, for UMACA/QR slot-1 in decimal (2-3 digits).
     ''' Mask bits: number i in 1st set = bit 56-i (table a), 2nd = bit 38-i (b), 3rd = bit 20-i (C),
-    ''' bit 0 = multi. Points come from CountPoints; Total = points * amount. Nothing if malformed.
+    ''' bit 0 = multi. Points come from the code's own IPAT.GetTensu; Total = points * amount. Nothing if malformed.
     ''' </summary>
-    Public Shared Function DecodeSlot(val As String, slot As Integer, ipat As Boolean) As Bet
+    Private Shared Function DecodeSlot(val As String, slot As Integer, ipat As Boolean) As Bet
         Try
             Dim n = val.Length
             If n < 27 OrElse Not val.StartsWith("10") Then Return Nothing
@@ -478,62 +462,14 @@ Public Class BettingSiteServer
                 Next
                 b.Kaime = sb.ToString()
             End If
-            b.Points = CountPoints(b.Kachishiki, b.System, b.Multi, b.Kumi1, b.Kumi2, b.Kumi3)
+            b.Points = _Ipat.GetTensu(New KeibaCom.KaimeCom.KaimeStruct With {.kachishiki = b.Kachishiki, .system = b.System,
+                                      .multiFlg = If(b.Multi, 1, 0), .kaimeKumi1 = b.Kumi1, .kaimeKumi2 = b.Kumi2, .kaimeKumi3 = b.Kumi3})
             If b.Kachishiki < 1 OrElse b.Kachishiki > 8 OrElse b.UnitAmount = 0 OrElse b.Points = 0 Then Return Nothing
             b.Total = b.Points * b.UnitAmount
             Return b
         Catch
             Return Nothing
         End Try
-    End Function
-
-    ''' <summary>Combination count, the same arithmetic as IPAT.GetTensu, from the three flag strings.</summary>
-    Public Shared Function CountPoints(ks As Integer, sys As Integer, multi As Boolean, k1 As String, k2 As String, k3 As String) As Long
-        If ks = 1 OrElse ks = 2 OrElse sys = 0 Then Return 1
-        Dim c, db, d, dc, ni, m, nic As Integer
-        For i = 1 To If(ks = 3, 8, 18)
-            Dim x = Mid(k1, i, 1) = "1", y = Mid(k2, i, 1) = "1", z = Mid(k3, i, 1) = "1"
-            If x Then c += 1
-            If y Then db += 1
-            If z Then d += 1
-            If x AndAlso y Then dc += 1
-            If x AndAlso z Then ni += 1
-            If y AndAlso z Then m += 1
-            If x AndAlso y AndAlso z Then nic += 1
-        Next
-        If ks = 3 Then
-            If sys = 1 Then Return CLng(c * db - dc * (dc - 1) / 2)
-            If sys = 2 Then Return CLng(c * (c - 1) / 2)
-            If sys = 3 Then Return d
-            Return 0
-        End If
-        If sys = 1 Then
-            Dim Kaijyou = c - dc - ni + nic, bc = db - dc - m + nic, cb = d - m - ni + nic
-            Dim e = dc - nic, ca = m - nic, cc = ni - nic, ninc = nic
-            If ks = 4 OrElse ks = 5 Then Return CLng(c * db - dc - dc * (dc - 1) / 2)
-            If ks = 6 Then Return c * db - dc
-            If ks = 7 Then
-                Return CLng(Kaijyou * ((e + bc) * (ca + cb + cc + ninc) + ca * (cb + cc) + ninc * (ca + cb + cc) + ca * (ca - 1) / 2 + ninc * (ninc - 1) / 2) + e * (bc * (ca + cb + cc + ninc) + ca * (cb + cc + ninc) + ninc * (cb + cc) + ca * (ca - 1) / 2 + ninc * (ninc - 1) / 2) + e * (e - 1) / 2 * (ca + cb + cc + ninc) + cc * (bc * (ca + cb + ninc) + ca * (cb + ninc) + cb * (e + ninc) + ca * (ca - 1) / 2 + ninc * (ninc - 1) / 2) + cc * (cc - 1) / 2 * (e + bc + ca + ninc) + ninc * (bc * (ca + cb) + ca * cb + ca * (ca - 1) / 2) + ninc * (ninc - 1) / 2 * (bc + ca + cb) + ninc * (ninc - 1) * (ninc - 2) / 6)
-            End If
-            If ks = 8 Then Return c * db * d - (d * dc + db * ni + c * m) + nic * 2
-            Return 0
-        End If
-        If sys = 2 Then
-            If ks = 4 OrElse ks = 5 Then Return CLng(c * (c - 1) / 2)
-            If ks = 6 Then Return c * (c - 1)
-            If ks = 7 Then Return CLng(c * (c - 1) * (c - 2) / 6)
-            If ks = 8 Then Return c * (c - 1) * (c - 2)
-            Return 0
-        End If
-        If ks = 6 AndAlso (sys = 3 OrElse sys = 4) Then Return If(multi, d * 2, d)
-        If ks = 8 AndAlso sys >= 3 AndAlso sys <= 5 Then Return If(multi, d * (d - 1) * 3, d * (d - 1))
-        If ks = 8 AndAlso sys >= 6 AndAlso sys <= 8 Then Return If(multi, d * 6, d)
-        If ks = 7 AndAlso sys = 6 Then Return d
-        ' kachishiki 7 / 4 / 5 with system 3: exactly one number in the first set; the third set less that number
-        If c <> 1 OrElse sys <> 3 Then Return 0
-        If ks = 7 Then Return CLng((d - ni) * (d - ni - 1) / 2)
-        If ks = 4 OrElse ks = 5 Then Return d - ni
-        Return 0
     End Function
 End Class
 

@@ -19,7 +19,7 @@ Public Class TestForm
             .konyuKin = 100
             .kaime = "08"
         End With
-        umacaObj.UmacaTohyo("test", "20240106", "06", "11", "1", Kaime, loginInfo)
+        umacaObj.UmacaTohyo("test", Now.ToString("yyyyMMdd"), "06", "11", "1", Kaime, loginInfo)
     End Sub
 
     Private Sub BtnSmappy_Click(sender As Object, e As EventArgs) Handles BtnSmappy.Click
@@ -35,7 +35,7 @@ Public Class TestForm
             .konyuKin = 100
             .kaime = ""
         End With
-        smappyObj.GetQRCode("test", "20240106", "06", "10", "1", Kaime)
+        smappyObj.GetQRCode("test", Now.ToString("yyyyMMdd"), "06", "10", "1", Kaime)
 
     End Sub
 

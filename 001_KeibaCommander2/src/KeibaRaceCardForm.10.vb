@@ -193,7 +193,7 @@ Partial Class KeibaRaceCardForm
     (ByVal sender As System.Object, _
         ByVal e As System.EventArgs) _
         Handles BtnRadio1.Click
-        Process.Start("http://radiko.jp/#!/live/RN1")
+        WebCom.WebNavigate1("http://radiko.jp/#!/live/RN1")
     End Sub
 
     '****************************************************************************
@@ -205,7 +205,7 @@ Partial Class KeibaRaceCardForm
     (ByVal sender As System.Object, _
         ByVal e As System.EventArgs) _
         Handles BtnRadio2.Click
-        Process.Start("http://radiko.jp/#!/live/RN2")
+        WebCom.WebNavigate1("http://radiko.jp/#!/live/RN2")
     End Sub
 
     '****************************************************************************

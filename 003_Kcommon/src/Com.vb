@@ -21,10 +21,11 @@ End Class
 
 Public Class WebCom
     ''' <summary>
-    ''' Opens the page in the user's browser.
+    ''' Opens the page in the user's browser. Mono's shell execute opens no URL, so on Unix the
+    ''' desktop's opener (xdg-open) is called with it.
     ''' </summary>
     Public Sub WebNavigate1(pUrl As String)
-        Process.Start(pUrl)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", """" & pUrl & """") Else Process.Start(pUrl)
     End Sub
 End Class
 

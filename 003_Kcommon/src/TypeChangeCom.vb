@@ -17,10 +17,11 @@ Public Class TypeChangeCom
     End Function
 
     ''' <summary>
-    ''' Shift-JIS text of bytes pPos to pPos + pLen - 1 (pPos is 1-based), untrimmed.
+    ''' Shift-JIS text of bytes pPos to pPos + pLen - 1 (pPos is 1-based), untrimmed. Bytes past the
+    ''' end read as nothing: callers read an empty odds snapshot ("") at fixed positions.
     ''' </summary>
     Public Shared Function byte2str(pByte As Byte(), pPos As Integer, pLen As Integer) As String
-        Return SJIS.GetString(pByte, pPos - 1, pLen)
+        Return SJIS.GetString(pByte, Math.Min(pPos - 1, pByte.Length), Math.Max(0, Math.Min(pLen, pByte.Length - pPos + 1)))
     End Function
 
     Public Shared Function byte2Int(pByte As Byte(), pPos As Integer, pLen As Integer) As Integer

@@ -461,18 +461,19 @@ Public Class RaceCardTests
         LoadRaceDay()
         Settings()
         OnUi(Sub()
-                 Using f = OpenCard("02")
-                     Assert.Empty(Col(f.C1FlexGridType1OddsHyo, 1))
+                 Using f = OpenCard()
                      f.BtnNextRace.PerformClick()
-                     Assert.Equal({"3R", "発走予定　２３：３２"}, {f.C1FlexGridRaceInfo1(0, 2), f.C1FlexGridRaceInfo1(0, 8)})
-                     Assert.EndsWith("東京 03R", f.Text)
+                     Assert.Equal({"2R", "発走予定　２３：３１"}, {f.C1FlexGridRaceInfo1(0, 2), f.C1FlexGridRaceInfo1(0, 8)})
+                     Assert.EndsWith("東京 02R", f.Text)
+                     ' Race 2 has no runners, odds or payouts yet: none of race 1's stay on the card.
+                     Assert.Equal({"", "", "", ""}, {f.C1FlexGridRaceCard1(3, 4), f.C1FlexGridType1OddsHyo.Rows.Count - 2, f.C1FlexGridHaraimodoshi(2, 1), f.C1FlexGridHaraimodoshi(10, 5)}.Select(Function(x) CStr(If(x, "")).Replace("0", "")))
+                     f.BtnNextRace.PerformClick()
                      f.BtnNextRace.PerformClick()
                      Assert.Equal("3R", f.C1FlexGridRaceInfo1(0, 2))
                      f.BtnBeforeRace.PerformClick()
                      f.BtnBeforeRace.PerformClick()
                      Assert.Equal({"1R", "発走予定　２３：３０"}, {f.C1FlexGridRaceInfo1(0, 2), f.C1FlexGridRaceInfo1(0, 8)})
-                     Assert.Equal(6, Col(f.C1FlexGridType1OddsHyo, 1).Length)
-                     Assert.Equal("1,230円", f.C1FlexGridHaraimodoshi(10, 5))
+                     Assert.Equal({"シロ", "6", "1,230円"}, {CStr(f.C1FlexGridRaceCard1(3, 4)).Trim(), CStr(f.C1FlexGridType1OddsHyo.Rows.Count - 2), f.C1FlexGridHaraimodoshi(10, 5)})
                  End Using
              End Sub)
         Assert.True(Errors() = "", Errors())
@@ -631,5 +632,74 @@ Public Class RaceCardTests
                  End Using
              End Sub)
         Assert.True(Errors() = "", Errors())
+    End Sub
+
+    <Fact>
+    Public Sub RefundsSpecialPayoutsAndCancellationShowOnTheCard()
+        LoadRaceDay()
+        ' Horse 3 refunded (HenkanUma3), special payout on win (TokubaraiFlag1); race 02 cancelled.
+        Call New DBAccessHarai().EntryHarai(JvRecord("HR", 717, 3, "2", 4, Day, 12, Day, 20, "05", 22, "01", 24, "01", 26, "01", 28, New String("0"c, 690),
+                                                     28, "0303", 41, "1", 61, "1", 454, "0102000001230001"))
+        Call New DBAccessRace().EntryRace(JvRecord("RA", 1270, 3, "9", 4, Day, 12, Day, 20, "05", 22, "01", 24, "01", 26, "02", 874, "2331", 882, "0300"))
+        Settings()
+        OnUi(Sub()
+                 Using f = OpenCard()
+                     Assert.Equal({"特払:70円", "返還情報:返還馬番：3番"}, {f.C1FlexGridHaraimodoshi(2, 1), f.C1FlexGridHaraimodoshi(17, 0)})
+                     f.BtnAllOn.PerformClick()
+                     Answer(Sub(d) CType(d, ShikinHaibunForm).BtnOK.PerformClick())
+                     f.BtnKaimeTenso.PerformClick()
+                     Assert.Equal({"1,230", "100", "0", "100", "100", "100"}, Col(f.C1FlexGridKaimeHyo, 15))
+                     Assert.Equal("1,630 円", f.C1FlexGridKaimeHyoTotal(1, 5))
+                     f.BtnNextRace.PerformClick()
+                     Assert.Equal(" このレースは中止です", f.C1FlexGridRaceInfo1(0, 7))
+                 End Using
+             End Sub)
+        Assert.True(Errors() = "", Errors())
+    End Sub
+
+    <Fact>
+    Public Sub WrongInputIsRefusedWithAMessage()
+        LoadRaceDay()
+        Settings()
+        OnUi(Sub()
+                 Using f = OpenCard()
+                     ' No horse ticked: the dialog warns and stays open.
+                     Answer(Sub(d)
+                                Dim k = CType(d, KaimeAddForm)
+                                k.BeginInvoke(Sub()
+                                                  k.BtnBoxTenkai2RT.PerformClick()
+                                                  Assert.True(k.Visible)
+                                                  k.BtnClose.PerformClick()
+                                              End Sub)
+                            End Sub)
+                     f.BtnKaimeAdd.PerformClick()
+                     Assert.Empty(Kaime())
+                     f.BtnAllOn.PerformClick()
+                     f.BtnKaimeTenso.PerformClick()
+                     ' A stake not in 100 yen units is refused.
+                     Answer(Sub(d)
+                                Dim k = CType(d, KonyuKinChangeForm)
+                                k.NumericUpDownKonyuKin.Value = 150
+                                k.BeginInvoke(Sub()
+                                                  k.BtnOK.PerformClick()
+                                                  Assert.True(k.Visible)
+                                                  k.BtnCancel.PerformClick()
+                                              End Sub)
+                            End Sub)
+                     ClickCell(f.C1FlexGridKaimeHyo, 2, 14)
+                     ' 500 yen cannot give six bets 100 each.
+                     Answer(Sub(d)
+                                Dim s = CType(d, ShikinHaibunForm)
+                                s.RdoShikinHaibun3.Checked = True
+                                s.NumericUpDowntSogaku.Value = 500
+                                s.BtnOK.PerformClick()
+                            End Sub)
+                     f.BtnShikinhaibun.PerformClick()
+                     Assert.All(Kaime(), Sub(k) Assert.EndsWith(":0", k))
+                 End Using
+             End Sub)
+        Assert.Equal({"KeibaCommander2: 正しい組合せを選択してください。", "KeibaCommander2: １００円単位で金額を入力してください。",
+                      "メッセージ: 買目の数が金額より多いので指定額以内で配分できません。" & vbCrLf & "ベットする買目の数を調整してください。"},
+                     Dialogs.Where(Function(d) Not d.EndsWith("Form")))
     End Sub
 End Class

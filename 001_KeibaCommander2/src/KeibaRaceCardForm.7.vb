@@ -4,6 +4,9 @@ Partial Friend Class KeibaRaceCardForm
     Private Sub ReadRaceInfo()
 
         Try
+            ' The race shown may have changed: runners and payouts of the one before go first.
+            ClearC1FlexGridRaceCard(1)
+            ClearC1FlexGridHaraimodoshi()
 
             Dim SQL As New System.Text.StringBuilder("")
             Dim DataKbn As String

@@ -32,7 +32,7 @@ Partial Class KeibaRaceCardForm
                         AdapterOpen.Fill(HaraiDt)
 
                         ' Only an exact single match fills the grid. With no row or several rows
-                        ' nothing is written here, and whatever the grid already shows stays.
+                        ' nothing is written here, and the grid stays as ReadRaceInfo cleared it.
                         If HaraiDt.Rows.Count = 1 Then
 
                             text.Clear()

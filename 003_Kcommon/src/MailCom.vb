@@ -10,7 +10,8 @@ Public Class MailCom
                         pTo As String, pFrom As String, pSubject As String, pBody As String, pAttachFiles As String)
         Using msg As New MailMessage(pFrom, pTo, pSubject, pBody)
             For Each f As String In pAttachFiles.Split(New Char() {ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
-                msg.Attachments.Add(New Attachment(f))
+                ' Read into memory, so no file stays open after the send (the log files are still written).
+                msg.Attachments.Add(New Attachment(New MemoryStream(File.ReadAllBytes(f)), Path.GetFileName(f)))
             Next
             Using client As New SmtpClient(pHost, pPort)
                 client.EnableSsl = True

@@ -399,7 +399,7 @@ Namespace C1.Win.C1FlexGrid
                     it.Idx = Items.Count
                     Items.Add(it)
                 End While
-                If TypeOf Me Is ColumnCollection Then Grid.TrimCells(value)
+                If TypeOf Me Is RowColCollection(Of Column) Then Grid.TrimCells(value)
                 Grid.Changed(True)
             End Set
         End Property
@@ -450,38 +450,20 @@ Namespace C1.Win.C1FlexGrid
         End Function
     End Class
 
-    Public Class RowCollection
+    Public Class RowColCollection(Of T As {RowCol, New})
         Inherits RowColCollection
 
-        Friend Sub New(grid As C1FlexGridBase)
-            MyBase.New(grid, 20)
+        Friend Sub New(grid As C1FlexGridBase, defaultSize As Integer)
+            MyBase.New(grid, defaultSize)
         End Sub
 
         Friend Overrides Function NewItem() As RowCol
-            Return New Row()
+            Return New T()
         End Function
 
-        Default Public ReadOnly Property Item(index As Integer) As Row
+        Default Public ReadOnly Property Item(index As Integer) As T
             Get
-                Return DirectCast(Items(index), Row)
-            End Get
-        End Property
-    End Class
-
-    Public Class ColumnCollection
-        Inherits RowColCollection
-
-        Friend Sub New(grid As C1FlexGridBase)
-            MyBase.New(grid, 75)
-        End Sub
-
-        Friend Overrides Function NewItem() As RowCol
-            Return New Column()
-        End Function
-
-        Default Public ReadOnly Property Item(index As Integer) As Column
-            Get
-                Return DirectCast(Items(index), Column)
+                Return DirectCast(Items(index), T)
             End Get
         End Property
     End Class
@@ -495,8 +477,8 @@ Namespace C1.Win.C1FlexGrid
         Public Event BeforeEdit As EventHandler(Of RowColEventArgs)
         Public Event OwnerDrawCell As EventHandler(Of OwnerDrawCellEventArgs)
 
-        Private ReadOnly _rows As RowCollection
-        Private ReadOnly _cols As ColumnCollection
+        Private ReadOnly _rows As RowColCollection(Of Row)
+        Private ReadOnly _cols As RowColCollection(Of Column)
         Private ReadOnly _styles As CellStyleCollection
         Private ReadOnly _merged As CellRangeCollection
         Private ReadOnly _tree As New GridTree()
@@ -534,8 +516,8 @@ Namespace C1.Win.C1FlexGrid
                      ControlStyles.UserPaint Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable, True)
             _styles = New CellStyleCollection(Me)
             _merged = New CellRangeCollection(Me)
-            _rows = New RowCollection(Me)
-            _cols = New ColumnCollection(Me)
+            _rows = New RowColCollection(Of Row)(Me, 20)
+            _cols = New RowColCollection(Of Column)(Me, 75)
             _rows.Count = 50
             _rows.Fixed = 1
             _cols.Count = 10
@@ -548,13 +530,13 @@ Namespace C1.Win.C1FlexGrid
             Controls.Add(_vsb)
         End Sub
 
-        Public ReadOnly Property Rows As RowCollection
+        Public ReadOnly Property Rows As RowColCollection(Of Row)
             Get
                 Return _rows
             End Get
         End Property
 
-        Public ReadOnly Property Cols As ColumnCollection
+        Public ReadOnly Property Cols As RowColCollection(Of Column)
             Get
                 Return _cols
             End Get

@@ -366,29 +366,12 @@ Public Class DataLoadTests
 
     <Fact>
     Public Sub JraButton_OpensTheSiteWithTheDesktopOpener()
-        ' A stand-in xdg-open on the PATH writes down the address it is given.
-        Dim bin = Path.Combine(Path.GetTempPath(), "kc2bin_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(bin)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" > """ & bin & "/url""" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
-        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
-        Try
-            WithSavePath(
-                Sub()
-                    Using f = OpenMain()
-                        f.ToolStripButtonJRA.PerformClick()
-                    End Using
-                End Sub)
-            For i = 1 To 50
-                If File.Exists(bin & "/url") Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
-            Assert.Equal("http://www.jra.go.jp/", File.ReadAllText(bin & "/url").Trim())
-        Finally
-            Environment.SetEnvironmentVariable("PATH", oldPath)
-            Directory.Delete(bin, True)
-        End Try
+        Assert.Equal({"http://www.jra.go.jp/"}, OpenedUrls(1, Sub() WithSavePath(
+            Sub()
+                Using f = OpenMain()
+                    f.ToolStripButtonJRA.PerformClick()
+                End Using
+            End Sub)))
     End Sub
 
     <Fact>

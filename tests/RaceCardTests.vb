@@ -512,29 +512,13 @@ Public Class RaceCardTests
     <Fact>
     Public Sub LinkButtonsOpenTheirPages()
         LoadRaceDay()
-        ' A stand-in xdg-open on the PATH writes down the address it is given.
-        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "kc2open_" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(bin)
-        IO.File.WriteAllText(IO.Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & bin & "/url""" & vbLf)
-        Process.Start("chmod", "+x " & IO.Path.Combine(bin, "xdg-open")).WaitForExit()
-        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
-        Try
-            OnCard(Sub(f)
-                       For Each b In {f.BtnRadio1, f.BtnRadio2, f.BtnGreenChannel, f.BtnJRA}
-                           b.PerformClick()
-                       Next
-                   End Sub)
-            Dim until = Now.AddSeconds(5)
-            Do Until IO.File.Exists(bin & "/url") AndAlso IO.File.ReadAllLines(bin & "/url").Length = 4 OrElse Now > until
-                Threading.Thread.Sleep(50)
-            Loop
-            Assert.Equal({"http://radiko.jp/#!/live/RN1", "http://radiko.jp/#!/live/RN2", "http://www.jra.go.jp/", "https://sp.gch.jp/gchW/webContents/html/top.html"},
-                         IO.File.ReadAllLines(bin & "/url").OrderBy(Function(x) x))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", oldPath)
-            IO.Directory.Delete(bin, True)
-        End Try
+        Dim urls = OpenedUrls(4, Sub() OnCard(Sub(f)
+                                                  For Each b In {f.BtnRadio1, f.BtnRadio2, f.BtnGreenChannel, f.BtnJRA}
+                                                      b.PerformClick()
+                                                  Next
+                                              End Sub))
+        Assert.Equal({"http://radiko.jp/#!/live/RN1", "http://radiko.jp/#!/live/RN2", "http://www.jra.go.jp/", "https://sp.gch.jp/gchW/webContents/html/top.html"},
+                     urls.OrderBy(Function(x) x))
     End Sub
 
     <Fact>

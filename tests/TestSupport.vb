@@ -74,6 +74,31 @@ Public Module TestSupport
         Loop
     End Sub
 
+    ''' <summary>
+    ''' The addresses the body opens in the browser: a stand-in xdg-open on the PATH writes each one
+    ''' down; waits up to 5 s for the count expected.
+    ''' </summary>
+    Public Function OpenedUrls(count As Integer, body As Action) As String()
+        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "kc2open_" & Guid.NewGuid().ToString("N"))
+        Dim url = IO.Path.Combine(bin, "url")
+        IO.Directory.CreateDirectory(bin)
+        IO.File.WriteAllText(IO.Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & url & """" & vbLf)
+        Process.Start("chmod", "+x " & IO.Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Try
+            body()
+            Dim until = Now.AddSeconds(5)
+            Do Until IO.File.Exists(url) AndAlso IO.File.ReadAllLines(url).Length >= count OrElse Now > until
+                Thread.Sleep(50)
+            Loop
+            Return IO.File.ReadAllLines(url)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+            IO.Directory.Delete(bin, True)
+        End Try
+    End Function
+
     ''' <summary>A new empty database in a temporary folder, made by the program's own code.</summary>
     Public Function NewDatabase() As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "kc2test_" & Guid.NewGuid().ToString("N"))

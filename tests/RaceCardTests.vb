@@ -208,6 +208,7 @@ Public Class RaceCardTests
     <Fact>
     Public Sub BoxOfThreeAddsTheSixExactasWithOddsAndFlatStakes()
         LoadRaceDay()
+        RegistryCom.SaveCurrentUserRegistry(REG_SHIKINHAIBUN_SUBKEY, "Odds6AdjustmentPercentage", "80")
         OnCard(Sub(f)
                    Answer(Sub(d)
                               Dim k = CType(d, KaimeAddForm)
@@ -221,8 +222,9 @@ Public Class RaceCardTests
                    Assert.Equal({"6:0102:100", "6:0103:100", "6:0201:100", "6:0203:100", "6:0301:100", "6:0302:100"}, Kaime())
                    Assert.Equal({"01-02", "01-03", "02-01", "02-03", "03-01", "03-02"}, Col(f.C1FlexGridKaimeHyo, 2))
                    Assert.Equal({"12.3", "45.6", "23.4", "34.5", "56.7", "67.8"}, Col(f.C1FlexGridKaimeHyo, 11))
+                   Assert.Equal({"9.8", "36.5", "18.7", "27.6", "45.4", "54.2"}, Col(f.C1FlexGridKaimeHyo, 10))
                    Assert.Equal("1,230", f.C1FlexGridKaimeHyo(2, 15))
-                   Assert.Equal({"6 点", "482 ％", "600 円", "1,230 円", "630 円"}, {0, 3, 4, 5, 6}.Select(Function(c) f.C1FlexGridKaimeHyoTotal(1, c)))
+                   Assert.Equal({"6 点", "386 ％", "482 ％", "600 円", "1,230 円", "630 円"}, {0, 2, 3, 4, 5, 6}.Select(Function(c) f.C1FlexGridKaimeHyoTotal(1, c)))
                End Sub)
     End Sub
 

@@ -381,6 +381,7 @@ Partial Friend Class KeibaRaceCardForm
                                 ' The current odds become the pre-sale odds before the stake is
                                 ' spread, and "-" marks them as unchanged from that base.
                                 _Kaime(j).choseimaeKonyuOdds = _Kaime(j).odds
+                                _Kaime(j).choseiatoKonyuOdds = _Kaime(j).choseimaeKonyuOdds * _OddsAdjustmentPercentage(_Kaime(j).kachishiki) / 100
                                 _Kaime(j).oddsHendo = "-"
                             Next
                             '金額配分設定
@@ -413,6 +414,7 @@ Partial Friend Class KeibaRaceCardForm
                         ' The current odds become the pre-sale odds before the stake is spread,
                         ' and "-" marks them as unchanged from that base.
                         _Kaime(i).choseimaeKonyuOdds = _Kaime(i).odds
+                        _Kaime(i).choseiatoKonyuOdds = _Kaime(i).choseimaeKonyuOdds * _OddsAdjustmentPercentage(_Kaime(i).kachishiki) / 100
                         _Kaime(i).oddsHendo = "-"
                     Next
                     '金額配分設定

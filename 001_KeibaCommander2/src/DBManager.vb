@@ -630,7 +630,7 @@ Module DBManager
         {"0", "Taijyu", "REAL", "NULL", ""},
         {"0", "Form", "TEXT", "NULL", ""},
         {"0", "Zenkeido", "REAL", "NULL", ""},
-        {"0", "Bure", "TEXT", "REAL", ""},
+        {"0", "Bure", "REAL", "NULL", ""},
         {"0", "MuchiGijyutsu", "TEXT", "NULL", ""}
     }
     ''' <summary>繁殖馬マスタを格納する</summary>

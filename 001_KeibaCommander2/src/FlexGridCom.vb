@@ -125,6 +125,7 @@ Module FlexGridCom
                     e.Graphics.DrawLine(linePen, rc.Left + x, rc.Bottom - y, rc.Right - y, rc.Bottom - y)
                     e.Graphics.DrawLine(linePen, rc.Left + x, rc.Top + x, rc.Left + x, rc.Bottom - y)
                     e.Graphics.DrawLine(linePen, rc.Right - y, rc.Top + x, rc.Right - y, rc.Bottom - y)
+                    linePen.Dispose()
                 ElseIf Cs.Name.Equals("Big.NormalBtn") OrElse Cs.Name.Equals("Big.FocusBtn") Then
                 'Big.NormalBtn・Big.FocusBtn
                     e.DrawCell(DrawCellFlags.All)
@@ -140,6 +141,7 @@ Module FlexGridCom
                     e.Graphics.DrawLine(linePen, rc.Left + x, rc.Bottom - y, rc.Right - y, rc.Bottom - y)
                     e.Graphics.DrawLine(linePen, rc.Left + x, rc.Top + x, rc.Left + x, rc.Bottom - y)
                     e.Graphics.DrawLine(linePen, rc.Right - y, rc.Top + x, rc.Right - y, rc.Bottom - y)
+                    linePen.Dispose()
                 End If
             End If
         End With

@@ -22,6 +22,8 @@ Class HostedControl
 	Dim FONT_FAMILY As String = "游ゴシック"
 	Dim FONT_SIZE As Single = 9
 	Dim FONT_STYLE As Drawing.FontStyle = FontStyle.Regular
+	Private _font As Font
+	Private _fontBold As Font
 
 	Friend Function UpdatePosition() As Boolean
 
@@ -49,7 +51,8 @@ Class HostedControl
 			' With the height above, this leaves the cell's last pixel column and row uncovered,
 			' so a 100x20 cell gets a 99x19 control.
 			rc.Width -= 1
-			_ctl.Font = New Font(FONT_FAMILY, FONT_SIZE, FONT_STYLE)
+			If _font Is Nothing Then _font = New Font(FONT_FAMILY, FONT_SIZE, FONT_STYLE)
+			_ctl.Font = _font
 			_ctl.Bounds = rc
 			_ctl.Padding = New Padding(5, 0, 0, 0)
 			_ctl.BackColor = SystemColors.Control
@@ -81,7 +84,8 @@ Class HostedControl
 			' 見える場合
 			rc.Height -= 1
 			rc.Width -= 1
-			_ctl.Font = New Font("游ゴシック", 9, FontStyle.Bold)
+			If _fontBold Is Nothing Then _fontBold = New Font("游ゴシック", 9, FontStyle.Bold)
+			_ctl.Font = _fontBold
 			_ctl.Bounds = rc
 			_ctl.Padding = New Padding(5, 0, 0, 0)
 			_ctl.BackColor = SystemColors.Control

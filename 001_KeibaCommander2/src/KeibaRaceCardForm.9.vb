@@ -22,10 +22,10 @@ Partial Class KeibaRaceCardForm
             Using Conn As SQLite.SQLiteConnection = DBManager.GetConnectDB
                 Using AdapterOpen As New SQLite.SQLiteDataAdapter(cSQL.ToString, Conn)
 
-                    ' A field that is Nothing is bound as an empty string instead.
-                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@Kaisaibi", If(_Kaisaibi, ""))
-                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@KaijyoNo", If(_KaijyoNo, ""))
-                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@RaceNo", If(_RaceNo, ""))
+                    ' A parameter that is Nothing is bound as an empty string instead.
+                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@Kaisaibi", If(pKaisaibi, ""))
+                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@KaijyoNo", If(pKaijyoNo, ""))
+                    AdapterOpen.SelectCommand.Parameters.AddWithValue("@RaceNo", If(pRaceNo, ""))
 
                     Using HaraiDt As New Data.DataTable
 

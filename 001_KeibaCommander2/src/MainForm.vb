@@ -978,6 +978,10 @@ Partial Friend Class MainForm
                         KaisaiJyoSet(_Kaisaibi)
                         ReadRaceInfo(_Kaisaibi, "")
                         SetRaceInfo()
+                        Timer1.Interval = 500
+                        Timer2.Interval = 1000
+                        Timer1.Enabled = True
+                        Timer2.Enabled = True
                         System.Windows.Forms.Application.DoEvents()
                     End If
                 End If
@@ -1124,6 +1128,8 @@ Partial Friend Class MainForm
                         nF2.ShowDialog(Me)
                     End Using
 
+                    ReadSchedule()
+
                     If _Kaisaibi <> "" Then
                         Using nF3 As JraVanSokuhoDataForm = New JraVanSokuhoDataForm(_Kaisaibi, "", "")
                             nF3.ShowDialog(Me)
@@ -1136,6 +1142,8 @@ Partial Friend Class MainForm
                         KaisaiJyoSet(_Kaisaibi)
                         ReadRaceInfo(_Kaisaibi, "")
                         SetRaceInfo()
+                        Timer1.Interval = 500
+                        Timer2.Interval = 1000
                         Timer1.Enabled = True
                         Timer2.Enabled = True
                     Else

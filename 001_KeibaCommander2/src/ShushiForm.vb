@@ -293,7 +293,7 @@ Friend Class ShushiForm
             End Using
 
         Catch ex As Exception
-            ExceptionProcess(ex)
+            Throw ex
         End Try
 
     End Sub

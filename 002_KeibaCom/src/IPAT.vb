@@ -222,7 +222,7 @@ Public Class IPAT
                     Options.AddArgument("--headless")
                 End If
                 Options.AddArgument("no-sandbox")
-                Options.AddArgument("--no-proxy-server'")
+                Options.AddArgument("--no-proxy-server")
                 _Driver1 = New EdgeDriver(_Service1, Options)
                 ' Every Until on this driver polls for at most 10 seconds.
                 _Driver1Wait = New WebDriverWait(_Driver1, New TimeSpan(0, 0, 10))
@@ -265,7 +265,7 @@ Public Class IPAT
                 Dim Options As New EdgeOptions
 
                 Options.AddArgument("no-sandbox")
-                Options.AddArgument("--no-proxy-server'")
+                Options.AddArgument("--no-proxy-server")
 
                 _Driver2 = New EdgeDriver(_Service2, Options)
                 _Driver2Wait = New WebDriverWait(_Driver2, New TimeSpan(0, 0, 10))

@@ -799,6 +799,12 @@ Public Class KaimeCom
                             If pKaime(i).choseiatoKonyuOdds = 0 OrElse pKaime(i).choseiatoKonyuOdds > MAX_ODDS(pKaime(i).kachishiki) Then pKaime(i).choseiatoKonyuOdds = MAX_ODDS(pKaime(i).kachishiki)
                             '調整オッズが1未満の場合、1とする
                             If pKaime(i).choseiatoKonyuOdds < 1 Then pKaime(i).choseiatoKonyuOdds = 1
+                        Next i
+
+                        '配分後オッズの高い順に並べ替え
+                        pKaime = GetSortKaime(3, pKaime)
+
+                        For i = 1 To UBound(pKaime)
                             mSikinHaibunOdds = mSikinHaibunOdds + (1 / pKaime(i).choseiatoKonyuOdds)
                             ' Running combined return rate, truncated to a whole percent. Odds 2.0
                             ' then 4.0 give 1 / 0.5 = 200, then 1 / 0.75 = 133.

@@ -117,9 +117,9 @@ Friend NotInheritable Class KeibaBetLog
             ' The ID is empty before Kaishi and after Owari, so calls outside a purchase are
             ' silently dropped.
             If _AppID = "" Then Exit Sub
-            ' Shortening happens before masking, so masking works on at most 200 characters plus
-            ' the ellipsis.
-            Dim msg As String = Kakusu(Mijikaku(pMsg, 200))
+            ' Masking happens before shortening, so a value is masked whole before the text is
+            ' cut to 200 characters plus the ellipsis.
+            Dim msg As String = Mijikaku(Kakusu(pMsg), 200)
             Dim L As New Kcommon.LogCom(_AppID)
             L.LogFileWrite("[" & _Mei & "] " & msg)
         Catch ex As Exception
@@ -208,7 +208,7 @@ Friend NotInheritable Class KeibaBetLog
                 Dim k As String = _Kekka
                 ' Owari can be reached without any Kekka call, and this label marks that case.
                 If k = "" Then k = "不明（途中で終わった）"
-                Lg("終了 結果=" & Mijikaku(k, 80) & " 再試行" & _SaishiKai.ToString & "回 計" & Byo(_Kaishi))
+                Lg("終了 結果=" & Mijikaku(Kakusu(k), 80) & " 再試行" & _SaishiKai.ToString & "回 計" & Byo(_Kaishi))
             Catch
             End Try
         Finally
@@ -428,8 +428,8 @@ Friend NotInheritable Class KeibaBetLog
             ' With i > 0, a message that starts with a line break is kept whole, and Mijikaku
             ' later folds the break into a space.
             If i > 0 Then s = s.Substring(0, i)
-            If TypeOf pEx Is BetException Then Return Mijikaku(s, 100)
-            Return pEx.GetType.Name & ":" & Mijikaku(s, 100)
+            If TypeOf pEx Is BetException Then Return Mijikaku(Kakusu(s), 100)
+            Return pEx.GetType.Name & ":" & Mijikaku(Kakusu(s), 100)
         Catch
         End Try
         Return ""

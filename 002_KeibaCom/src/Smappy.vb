@@ -94,12 +94,12 @@ Public Class Smappy
               as2 = as2 + 1
             End If
 
-            If Mid(pKaime.kaimeKumi1, i, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, i, 1) = "1" Then
+            If Mid(pKaime.kaimeKumi1, i, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, i, 1) = "1" AndAlso Mid(pKaime.kaimeKumi3, i, 1) = "1" Then
               as1 = as1 + 1
             End If
           Next
           ' Pairs across the two columns, minus a horse paired with itself, minus duplicate
-          ' unordered pairs, plus one same-bracket pair for each bracket marked in both columns.
+          ' unordered pairs, plus one same-bracket pair for each bracket marked in all three columns.
           ' Example: 2 and 3 marked with 1 shared gives 6-1-0+1 = 6.
           TotalSum = CInt((a1s1 * a1s2 - as2 - as2 * (as2 - 1) / 2) + as1)
         ElseIf pKaime.system = 2 Then    'システム=ボックス
@@ -449,7 +449,7 @@ Public Class Smappy
           LogCom.LogFileWrite(errMessage)
           Throw New BetException("4", errMessage)
         End If
-        total = total + pKaime(kumi).konyuKin
+        total = total + pKaime(kumi).konyuKinTotal
       Next
       ' Equal to the limit is allowed.
       If total > Me._MaxBetTotalKingaku Then

@@ -166,7 +166,7 @@ Public Class Umaca
                     lgc.LogFileWrite(errMsg)
                     Throw New BetException("4", errMsg)
                 End If
-                konyuKinTotal += pKaime(kaimeCnt).konyuKin
+                konyuKinTotal += pKaime(kaimeCnt).konyuKinTotal
             Next
 
             If konyuKinTotal > _MaxBetTotalKingaku Then
@@ -410,7 +410,7 @@ Public Class Umaca
                                 If InStr(receiveStr, "初期画面からやり直してください") <> 0 Then
                                     _Lg.Kekka("失敗 ログインエラー（初期画面からやり直してください）")
                                     AppMsgBox.MsgBox("ログインエラーが発生しました。", MsgBoxStyle.OkOnly, Nothing)
-                                    Exit Sub
+                                    Throw New BetException("4", "ログインエラーが発生しました。")
                                 End If
 
                                 '2回目－3回目(複数回）用値取得
@@ -1024,7 +1024,7 @@ Public Class Umaca
                         PQ_cnt += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
                         PQR_cnt += 1
                     End If
 
@@ -1432,7 +1432,7 @@ Public Class Umaca
 
                                 If InStr(receiveStr, "初期画面からやり直してください") <> 0 Then
                                     AppMsgBox.MsgBox("ログインエラーが発生しました。", MsgBoxStyle.OkOnly, Nothing)
-                                    Exit Function
+                                    Throw New BetException("4", "ログインエラーが発生しました。")
                                 End If
 
                                 'パラメータの抽出

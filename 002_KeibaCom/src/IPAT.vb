@@ -2883,9 +2883,8 @@ Public Class IPAT
             Dim Total As Long = 0
             Dim TohyoKbn As Integer = 0
             For ir = 1 To UBound(pKaime)
-                ' Rows with no amount or no combinations are skipped, not rejected. Only konyuKin
-                ' is capped and summed, so Total is the sum of per-point amounts, not of
-                ' konyuKinTotal.
+                ' Rows with no amount or no combinations are skipped, not rejected. konyuKin is
+                ' capped per point, and Total sums konyuKinTotal, the amount of each row.
                 If pKaime(ir).konyuKin = 0 OrElse pKaime(ir).konyuKinTotal = 0 Then
                     Log.LogFileWrite("購入金額が０円のため読み飛ばします：" & pKaime(ir).kaime)
                 Else
@@ -2895,7 +2894,7 @@ Public Class IPAT
                         Throw New BetException("4", Kekka)
                     End If
                     TohyoKbn += 1
-                    Total += pKaime(ir).konyuKin
+                    Total += pKaime(ir).konyuKinTotal
                 End If
             Next
 

@@ -256,24 +256,41 @@ Public Class DataLoadTests
 
     <Fact>
     Public Sub DateButton_ListsTheRacesOfThePickedDay()
+        Dim pick = Sub(day As String)
+                       Answer(Sub(d)
+                                  Dim s = CType(d, SelectDateForm)
+                                  s.CboYear.SelectedItem = day.Substring(0, 4) & "年"
+                                  s.CboMMDD.SelectedItem = s.CboMMDD.Items.Cast(Of String).First(Function(x) x.StartsWith(day.Substring(4, 2) & "月" & day.Substring(6, 2)))
+                                  s.BtnOK.PerformClick()
+                              End Sub)
+                   End Sub
         WithSavePath(
             Sub()
                 Using f = OpenMain()
                     Dim other = Now.AddDays(-7).ToString("yyyyMMdd")
                     Call New DBAccessSchedule().EntrySchedule(YS("06", other))
                     Call New DBAccessRace().EntryRace(RA("2", "06", "11", "1540", "中山１１Ｒ", other))
-                    Answer(Sub(d)
-                               Dim s = CType(d, SelectDateForm)
-                               s.CboYear.SelectedItem = other.Substring(0, 4) & "年"
-                               s.CboMMDD.SelectedItem = s.CboMMDD.Items.Cast(Of String).First(Function(x) x.StartsWith(other.Substring(4, 2) & "月" & other.Substring(6, 2)))
-                               s.BtnOK.PerformClick()
-                           End Sub)
+                    pick(other)
                     f.BtnDate.PerformClick()
                     Assert.Empty(Messages())
                     Assert.Equal(other.Substring(0, 4) & "年" & other.Substring(4, 2) & "月" & other.Substring(6, 2) & "日", f.BtnDate.Text)
                     Assert.Equal({"中山"}, Column(f, 0))
                     Assert.Equal({"15時39分"}, Column(f, 2))
                     Assert.Equal({"中山"}, f.tvwKaijyo.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                End Using
+            End Sub)
+        ' With no race day up to today at the start, the clock and the deadline colours start with the picked day.
+        WithSavePath(
+            Sub()
+                Dim ahead = Now.AddDays(7).ToString("yyyyMMdd")
+                Call New DBAccessSchedule().EntrySchedule(YS("06", ahead))
+                Call New DBAccessRace().EntryRace(RA("2", "06", "11", "1540", "中山１１Ｒ", ahead))
+                Using f As New MainForm
+                    f.Show()
+                    pick(ahead)
+                    f.BtnDate.PerformClick()
+                    Assert.Equal({"中山"}, Column(f, 0))
+                    Assert.True(f.Timer1.Enabled And f.Timer2.Enabled)
                 End Using
             End Sub)
     End Sub
@@ -321,6 +338,22 @@ Public Class DataLoadTests
                     Assert.Equal({1, 0}, {listed, left})
                     Assert.Equal(5, Count("RACE"))
                     Assert.Equal(5, Column(f, 0).Length)
+                End Using
+            End Sub)
+        ' Started on an empty database, the races that the maintenance loads are listed.
+        WithSavePath(
+            Sub()
+                Using f As New MainForm
+                    f.Show()
+                    PlaceStoredData()
+                    Answer(Sub(d) d.BeginInvoke(Sub() CType(d, DataBaseMaintenanceForm).BtnDbRestruct.PerformClick()))
+                    Answer(DialogResult.Yes)
+                    Answer(DialogResult.OK)
+                    Answer(AddressOf SetupFrom20231231)
+                    Answer(AddressOf LetWork)
+                    f.ToolStripButtonDataBaseMaintenance.PerformClick()
+                    Assert.Equal(5, Column(f, 0).Length)
+                    Assert.True(f.Timer1.Enabled And f.Timer2.Enabled)
                 End Using
             End Sub)
     End Sub

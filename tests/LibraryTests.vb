@@ -65,4 +65,49 @@ Public Class LibraryTests
         Assert.Equal("4", ex.GetErrKbn())
         Assert.Equal("過去の開催日は投票できません。", ex.Message)
     End Sub
+
+    <Fact>
+    Public Sub TotalLimit_CountsEveryTicketOfABoxBet()
+        ' A quinella box of all 18 horses is 153 tickets; at 7,000 yen each that is 1,071,000 yen.
+        Dim today = Now.ToString("yyyyMMdd")
+        Dim box = Function()
+                      Dim k(1) As KaimeCom.KaimeStruct
+                      k(1).kachishiki = 4
+                      k(1).system = 2
+                      k(1).kaimeKumi1 = New String("1"c, 18)
+                      k(1).konyuKin = 7000
+                      Return k
+                  End Function
+        Dim refusals = {
+            Assert.Throws(Of BetException)(Sub() Call New IPAT(1).TohyoShori("test", New IPAT.LoginInfoStruct, today, "06", "11", "1", box(), 0)),
+            Assert.Throws(Of BetException)(Sub() Call New Umaca(1).UmacaTohyo("test", today, "06", "11", "1", box(), New Umaca.UmacaLoginInfoStruct)),
+            Assert.Throws(Of BetException)(Sub() Call New Smappy(1).GetQRCode("test", today, "06", "11", "1", box()))}
+        Assert.All(refusals, Sub(e) Assert.Equal("合計金額が1000000円を超えています。", e.Message))
+    End Sub
+
+    <Fact>
+    Public Sub BracketFormation_CountsTheSameBracketPairOnlyWhereTheThirdColumnMarksIt()
+        ' Brackets 1 and 2 against 2 and 3 give 1-2, 1-3 and 2-3, and 2-2 only with bracket 2 in column three.
+        Dim k As New KaimeCom.KaimeStruct With {.kachishiki = 3, .system = 1, .kaimeKumi1 = "11000000", .kaimeKumi2 = "01100000", .kaimeKumi3 = "00000000"}
+        Dim zoro = k
+        zoro.kaimeKumi3 = "01000000"
+        Assert.Equal({3, 4, 3, 4}, {New Umaca(1).GetTensu(k), New Umaca(1).GetTensu(zoro), New Smappy(1).GetTensu(k), New Smappy(1).GetTensu(zoro)})
+    End Sub
+
+    <Fact>
+    Public Sub BetLog_MasksANumberThatACutWouldSplit()
+        ' An 11-digit number just before each cut: 200 for a line, 100 for a reason, 80 for the end line's result.
+        Dim id = "betlog" & Guid.NewGuid().ToString("N")
+        Dim file = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\KeibaCom\log\" & id & ".log"
+        Dim log As New KeibaBetLog
+        log.Kaishi(id, "投票", KeibaBetLog.TEJUN_IPAT_TOHYO, {}, "")
+        log.Lg(New String("x"c, 196) & " 98765432109")
+        log.Shippai(New BetException("4", New String("x"c, 96) & " 98765432109"))
+        log.Kekka(New String("x"c, 76) & " 98765432109")
+        log.Owari()
+        Dim text = IO.File.ReadAllText(file)
+        IO.File.Delete(file)
+        Assert.Contains("****", text)
+        Assert.DoesNotContain("987", text)
+    End Sub
 End Class

@@ -1,5 +1,5 @@
 ' BettingSite: a stand-in for the betting site's HTTP pages, for tests and local runs. It answers the
-' requests that 002_KeibaCom (IPAT.vb ZandakaShokai/ZandakaShokai2/TohyoShori, Umaca.vb UmacaTohyo/
+' requests that KeibaCom (IPAT.vb ZandakaShokai/ZandakaShokai2/TohyoShori, Umaca.vb UmacaTohyo/
 ' GetUmacaZandaka, Smappy.vb GetQRCode) sends, keeps its own state (session tokens, balances, bets)
 ' and parses only what the code sends. It is not the real site and copies none of its pages.
 '

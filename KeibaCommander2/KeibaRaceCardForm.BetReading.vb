@@ -326,17 +326,17 @@ Partial Friend Class KeibaRaceCardForm
                     Using adapterHarai As New SQLiteDataAdapter(sqliteCmd_harai)
                         Using dt_harai As New DataTable
                             adapterHarai.Fill(dt_harai)
-                            For Each dr_kounyu As DataRow In dt_konyu.Rows
+                            For Each dr_konyu As DataRow In dt_konyu.Rows
                                 Dim kaimeData As KaimeStruct = New KaimeStruct
                                 '馬券情報を取得
-                                kaimeData.kachishiki = DBNull2Int(dr_kounyu("Kachishiki"))
-                                kaimeData.kaime = DBNull2Str(dr_kounyu("Kaime"))
-                                kaimeData.konyuKin = DBNull2Int(dr_kounyu("KonyuKin"))
+                                kaimeData.kachishiki = DBNull2Int(dr_konyu("Kachishiki"))
+                                kaimeData.kaime = DBNull2Str(dr_konyu("Kaime"))
+                                kaimeData.konyuKin = DBNull2Int(dr_konyu("KonyuKin"))
                                 kaimeData.haraimodoshiUnit = 0
                                 kaimeData.henkanFlg = 0
                                 '払戻金額設定
                                 If dt_harai.Rows.Count = 1 Then
-                                    HaraiUnitSet(kaimeData, DBNull2Str(dr_kounyu("Kachishiki")), dt_harai.Rows(0))
+                                    HaraiUnitSet(kaimeData, DBNull2Str(dr_konyu("Kachishiki")), dt_harai.Rows(0))
                                 End If
                                 ToshiKin += kaimeData.konyuKin
                                 ' Each bet is rounded separately before summing, so the total

@@ -463,13 +463,13 @@ Partial Class KeibaRaceCardForm
             ' Now is read once per tick so every comparison and difference below uses the same
             ' instant.
             _NowNow = Now
-            _NnowYyyyMMddHHmmss = _NowNow.ToString("yyyyMMddHHmmss")
+            _NowYyyyMMddHHmmss = _NowNow.ToString("yyyyMMddHHmmss")
 
-            ' _DrawaStatus 1 means the cancelled message is already drawn, so later ticks leave
+            ' _DrawStatus 1 means the cancelled message is already drawn, so later ticks leave
             ' the grid untouched.
             If _ChushiFlg = 1 Then
                 '中止の場合
-                If _DrawaStatus = 1 Then
+                If _DrawStatus = 1 Then
                     '既に描画が済んでいる場合は描画をしない
                 Else
                     '描画する
@@ -477,15 +477,15 @@ Partial Class KeibaRaceCardForm
                         = " このレースは中止です"
                     C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeCancel.Center")
                     C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeCancel.Center")
-                    _DrawaStatus = 1
+                    _DrawStatus = 1
                 End If
             Else
                 ' Both sides are fixed-width yyyyMMddHHmmss digit strings, so string order equals
                 ' time order at one-second precision; at the exact deadline second this is false
                 ' and the countdown branch shows a zero difference.
-                If _DenwaShimekiriDateTime.ToString("yyyyMMddHHmmss") < _NnowYyyyMMddHHmmss Then
+                If _DenwaShimekiriDateTime.ToString("yyyyMMddHHmmss") < _NowYyyyMMddHHmmss Then
                     '締切以後の場合
-                    If _DrawaStatus = 2 Then
+                    If _DrawStatus = 2 Then
                         '既に描画が済んでいる場合は描画をしない
                     Else
                         '描画する
@@ -493,7 +493,7 @@ Partial Class KeibaRaceCardForm
                             = " このレースは電話投票が締め切られました"
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeOver.Center")
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeOver.Center")
-                        _DrawaStatus = 2
+                        _DrawStatus = 2
                     End If
                 Else
                     '締切以前の場合
@@ -507,27 +507,27 @@ Partial Class KeibaRaceCardForm
                     ' _TimeAlertSecond3.
                     If _TimeAlertDiff >= _TimeAlertSecond1 Then
                         '時刻表示色背景色を書換え
-                        If _DrawaStatus = 3 Then
+                        If _DrawStatus = 3 Then
                             '既に描画が済んでいる場合は描画をしない
                         Else
                             '描画する
                             C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeBefore.Center")
-                            ' _DrawaStatus 3 stops the steady style from being reapplied on every
+                            ' _DrawStatus 3 stops the steady style from being reapplied on every
                             ' tick; only states 5 and 6 repaint each time.
                             C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeBefore.Center")
-                            _DrawaStatus = 3
+                            _DrawStatus = 3
                         End If
                     ElseIf _TimeAlertDiff < _TimeAlertSecond1 _
                         AndAlso _TimeAlertDiff > _TimeAlertSecond2 Then
                         '時刻表示色背景色を書換え
                         '点滅をOFFにする
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeBefore1Off.Center")
-                        If _DrawaStatus = 4 Then
+                        If _DrawStatus = 4 Then
                             '既に描画が済んでいる場合は描画をしない
                         Else
                             '描画する
                             C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeBefore1Off.Center")
-                            _DrawaStatus = 4
+                            _DrawStatus = 4
                         End If
                         '点滅をonにする
                     ElseIf _TimeAlertDiff <= _TimeAlertSecond2 _
@@ -535,13 +535,13 @@ Partial Class KeibaRaceCardForm
                         '時刻表示色背景色を書換え
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeBefore1" + _DenwaShimekiriAlertColor + ".Center")
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeBefore1" + _DenwaShimekiriAlertColor + ".Center")
-                        _DrawaStatus = 5
+                        _DrawStatus = 5
                         '点滅をonにする
                     ElseIf _TimeAlertDiff <= _TimeAlertSecond3 Then
                         '時刻表示色背景色を書換え
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex1, "Big.TimeBefore2" + _DenwaShimekiriAlertColor + ".Center")
                         C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex2, "Big.TimeBefore2" + _DenwaShimekiriAlertColor + ".Center")
-                        _DrawaStatus = 6
+                        _DrawStatus = 6
                     End If
                     '投票締切1分前音声再生1
                     If _TimeAlertSound1 = 1 AndAlso
@@ -564,7 +564,7 @@ Partial Class KeibaRaceCardForm
                 End If
                 '発走時刻が発走ずみの場合
                 If _ShussoDateTime.ToString("yyyyMMddHHmmss") < _
-                _NnowYyyyMMddHHmmss Then
+                _NowYyyyMMddHHmmss Then
                     '発走済みはアラートで表示
                     C1FlexGridRaceInfo1.SetCellStyle(0, _ColIndex3, "Big.TimeOver.Center")
                     Exit Sub

@@ -235,7 +235,7 @@ Partial Friend Class KeibaRaceCardForm
 
             ' 選択された買目を決定表に設定
             Dim pIdx As Integer
-            Dim pSelectErrMes As String = ""
+            Dim pSelectFlg As String = ""
             For i As Integer = 1 To UBound(_Odds)
                 If _Odds(i).selectFlg = 1 Then
                     ' 選択フラグをクリア
@@ -258,11 +258,11 @@ Partial Friend Class KeibaRaceCardForm
                     End With
                     ' Set to "1" when at least one combination was selected; an empty string means
                     ' nothing was selected.
-                    pSelectErrMes = "1"
+                    pSelectFlg = "1"
                 End If
             Next
 
-            If pSelectErrMes = "1" Then
+            If pSelectFlg = "1" Then
                 ' オッズ表をセットし、金額の列には文字色で選択済みを表す。
                 SetOdds()
 

@@ -88,23 +88,23 @@ Partial Friend Class KeibaRaceCardForm
                             Dim strJyuryoShubetsuCD As String
                             Dim strJyuryoShubetsuName As String
                             Dim strKyosoKigoCD As String
-                            Dim Syabetu As String
+                            Dim SyubetuJyoken As String
                             strGradeCD = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("GradeCD"))
                             strKyosoMeiRyakusho10 = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("KyosoMeiRyakusho10"))
                             strKyosoJyokenCDSaijyakunen = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("KyosoJyokenCDSaijyakunen"))
                             _Kyori = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("Kyori"))
                             strTrackCD = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("TrackCD"))
-                            _TraCkShubetsuCD = KeibaInfo.GetTrackShubetsuCd(strTrackCD)
-                            _TraCkShubetsuName = KeibaInfo.GetTrackShubetsuName(strTrackCD)
+                            _TrackShubetsuCD = KeibaInfo.GetTrackShubetsuCd(strTrackCD)
+                            _TrackShubetsuName = KeibaInfo.GetTrackShubetsuName(strTrackCD)
                             strKyosoShubetuCD = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("KyosoShubetuCD"))
                             strJyuryoShubetsuCD = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("JyuryoShubetsuCD"))
                             strJyuryoShubetsuName = KeibaInfo.GetJyuryoName(strJyuryoShubetsuCD)
                             strKyosoKigoCD = TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("KyosoKigoCD"))
-                            Syabetu = ""
+                            SyubetuJyoken = ""
                             If strKyosoMeiRyakusho10 <> "" Then
-                                Syabetu = strKyosoMeiRyakusho10 & " " & KeibaInfo.GetSyubetuName2(strKyosoShubetuCD) & " " & KeibaInfo.GetJyokenName3(strKyosoJyokenCDSaijyakunen) & " " & KeibaInfo.GetJyuryoName(TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("JyuryoShubetsuCD"))) & " " & _TraCkShubetsuName & _Kyori & "m"
+                                SyubetuJyoken = strKyosoMeiRyakusho10 & " " & KeibaInfo.GetSyubetuName2(strKyosoShubetuCD) & " " & KeibaInfo.GetJyokenName3(strKyosoJyokenCDSaijyakunen) & " " & KeibaInfo.GetJyuryoName(TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("JyuryoShubetsuCD"))) & " " & _TrackShubetsuName & _Kyori & "m"
                             Else
-                                Syabetu = KeibaInfo.GetSyubetuName2(strKyosoShubetuCD) & " " & KeibaInfo.GetJyokenName3(strKyosoJyokenCDSaijyakunen) & " " & KeibaInfo.GetJyuryoName(TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("JyuryoShubetsuCD"))) & " " & _TraCkShubetsuName & _Kyori & "m"
+                                SyubetuJyoken = KeibaInfo.GetSyubetuName2(strKyosoShubetuCD) & " " & KeibaInfo.GetJyokenName3(strKyosoJyokenCDSaijyakunen) & " " & KeibaInfo.GetJyuryoName(TypeChangeCom.DBNull2Str(dt.Rows.Item(0)("JyuryoShubetsuCD"))) & " " & _TrackShubetsuName & _Kyori & "m"
                             End If
 
                             'レース情報表示
@@ -119,12 +119,12 @@ Partial Friend Class KeibaRaceCardForm
                             C1FlexGridRaceInfo1.SetCellStyle(0, 2, "Big.Output.Center.White.Black")
                             C1FlexGridRaceInfo1.Item(0, 3) = KeibaInfo.GetGradeNameCompact(strGradeCD)
                             C1FlexGridRaceInfo1.SetCellStyle(0, 3, "Big.Output.Center.White.Black")
-                            C1FlexGridRaceInfo1.Item(0, 4) = Syabetu
+                            C1FlexGridRaceInfo1.Item(0, 4) = SyubetuJyoken
                             C1FlexGridRaceInfo1.SetCellStyle(0, 4, "Big.Output.Left.White.Black")
                             C1FlexGridRaceInfo1.Item(0, 5) = SyussoTosu & "頭"
                             C1FlexGridRaceInfo1.SetCellStyle(0, 5, "Big.Output.Center.White.Black")
-                            C1FlexGridRaceInfo1.Item(0, 6) = StrConv("電話投票締切 " & Mid(_Denwashimekiri, 1, 2) & ":" & Mid(_Denwashimekiri, 3, 2), VbStrConv.Wide, 0)
-                            C1FlexGridRaceInfo1.Item(0, 8) = StrConv("発走予定 " & Mid(_ShussoTime, 1, 2) & ":" & Mid(_ShussoTime, 3, 2), VbStrConv.Wide, 0)
+                            C1FlexGridRaceInfo1.Item(0, _ColIndex1) = StrConv("電話投票締切 " & Mid(_Denwashimekiri, 1, 2) & ":" & Mid(_Denwashimekiri, 3, 2), VbStrConv.Wide, 0)
+                            C1FlexGridRaceInfo1.Item(0, _ColIndex3) = StrConv("発走予定 " & Mid(_ShussoTime, 1, 2) & ":" & Mid(_ShussoTime, 3, 2), VbStrConv.Wide, 0)
 
                             'レースカウントダウンサウンドファイル
                             _TimeAlertSound1 = CInt(RegistryCom.GetCurrentUserRegistry(REG_ENV_SUBKEY, "TimeAlertSound1", "0"))
@@ -162,8 +162,8 @@ Partial Friend Class KeibaRaceCardForm
             End If
             ' This fills slots 1 to 8, so _OddsMoji must have at least nine elements before this
             ' runs.
-            For tansho As Integer = 1 To 8
-                _OddsMoji(tansho) = DBAccess.GetOddsMoji(_Kaisaibi, _KaijyoNo, _RaceNo, tansho)
+            For kachishiki As Integer = 1 To 8
+                _OddsMoji(kachishiki) = DBAccess.GetOddsMoji(_Kaisaibi, _KaijyoNo, _RaceNo, kachishiki)
             Next
 
             '買い目情報読込み
@@ -402,7 +402,7 @@ Partial Friend Class KeibaRaceCardForm
         End Using
     End Sub
 
-    Private Sub BtnCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnShikinhaibun.Click
+    Private Sub BtnShikinhaibun_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnShikinhaibun.Click
         Try
             ' With no bets the dialog is never shown.
             If UBound(_Kaime) = 0 Then Exit Try

@@ -25,7 +25,7 @@ Partial Friend Class KeibaRaceCardForm
     Private FR_COLOR_CHK_ON As Color = System.Drawing.SystemColors.Highlight
     Private FR_COLOR_CHK_OFF As Color = System.Drawing.SystemColors.ControlText
 
-    Private _DrawaStatus As Integer = 0
+    Private _DrawStatus As Integer = 0
 
     '時間アラート秒数初期値　アラート１（初期値300秒＝５分）、アラート２（初期値120秒＝２分）、アラート３（初期値60秒＝１分）
     Private _TimeAlertSecond1 As Integer = 300
@@ -49,7 +49,7 @@ Partial Friend Class KeibaRaceCardForm
     Private _OddsMoji(8) As String
 
     '時間アラートの表示・非表示を格納
-    Private _TimeAlartFlg As String = "0"
+    Private _TimeAlertFlg As String = "0"
 
     'KEIBA.mdbから取得した馬毎レース情報
     'KEIBA.mdbから取得した馬毎レース結果情報

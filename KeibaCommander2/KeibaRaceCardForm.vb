@@ -20,7 +20,7 @@ Partial Friend Class KeibaRaceCardForm
     Private components As System.ComponentModel.IContainer
 
     Private _NowNow As DateTime
-    Private _NnowYyyyMMddHHmmss As String
+    Private _NowYyyyMMddHHmmss As String
     Private _TimeAlertDiff As Long
     Private _TimeAlertSound1 As Integer
     Private _TimeAlertSound2 As Integer
@@ -35,8 +35,8 @@ Partial Friend Class KeibaRaceCardForm
     Private _Kaisaibi As String
     Private _KaijyoNo As String
     Private _RaceNo As String
-    Private _TraCkShubetsuCD As String
-    Private _TraCkShubetsuName As String
+    Private _TrackShubetsuCD As String
+    Private _TrackShubetsuName As String
     Private _Kyori As String
     Private _Odds As KeibaCom.OddsCom.OddsStruct()
     Private _Kaime As KeibaCom.KaimeCom.KaimeStruct()

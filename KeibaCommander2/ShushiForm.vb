@@ -53,7 +53,7 @@ Friend Class ShushiForm
         ClearC1FlexGridShushiHyoTotal()
 
         '収支表DB読込
-        ReadShishiHyo()
+        ReadShushiHyo()
 
         '収支表表示
         SetShushiHyo()
@@ -379,7 +379,7 @@ Friend Class ShushiForm
     End Sub
 
     '=================================================================================
-    ' ReadShishiHyo
+    ' ReadShushiHyo
     '
     ' 機能：ShushiHyoテーブルから収支表一覧を読込む
     '
@@ -387,7 +387,7 @@ Friend Class ShushiForm
     '
     ' 備考：
     '=================================================================================
-    Private Sub ReadShishiHyo()
+    Private Sub ReadShushiHyo()
 
         Try
             'DB→DataTable
@@ -857,7 +857,7 @@ Friend Class ShushiForm
             RecordShushi()
 
             'データベースから読込
-            ReadShishiHyo()
+            ReadShushiHyo()
 
             'データベースから読込んだデータで画面を再描画
             SetShushiHyo()

@@ -14,7 +14,7 @@ Partial Friend Class KaimeAddForm
 		' This is a box bet for an ordered two-horse type: every ordered pair of different checked
 		' horses. It returns 1 with the bets in _Addkaime, or 0 when nothing was produced or an
 		' error occurred.
-		Dim loopCnt1, loopCNt2 As Integer
+		Dim loopCnt1, loopCnt2 As Integer
 		Dim umaban1, umaban2 As String
 		Dim kaime As String
 
@@ -141,12 +141,12 @@ Partial Friend Class KaimeAddForm
 			ReDim _Addkaime(Cnt)
 			For loopCnt1 = 1 To KeibaInfo.GetMaxKyosoSu()
 				If umaInf(loopCnt1) = "1" Then
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 						' This count condition must stay identical to the one in the fill loop
 						' below, or the fill runs past the array or leaves empty slots at the end.
 						' Ordered pairs are counted, so 3 checked horses give 3 × 2 = 6 bets, with
 						' 01-02 and 02-01 both kept.
-						If loopCnt1 <> loopCNt2 AndAlso umaInf(loopCNt2) = "1" Then
+						If loopCnt1 <> loopCnt2 AndAlso umaInf(loopCnt2) = "1" Then
 							Cnt = Cnt + 1
 						End If
 					Next
@@ -162,9 +162,9 @@ Partial Friend Class KaimeAddForm
 
 				If umaInf(loopCnt1) = "1" Then
 					'相手馬を選ぶ
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-						If loopCnt1 <> loopCNt2 AndAlso umaInf(loopCNt2) = "1" Then
+						If loopCnt1 <> loopCnt2 AndAlso umaInf(loopCnt2) = "1" Then
 
 							Cnt = Cnt + 1
 							_Addkaime(Cnt).kachishiki = 6 'バーグ
@@ -173,7 +173,7 @@ Partial Friend Class KaimeAddForm
 							' Numbers are zero-padded to two digits so every bet has a fixed
 							' width: horses 7 and 12 give "0712".
 							umaban1 = loopCnt1.ToString.PadLeft(2, CChar("0"))
-							umaban2 = loopCNt2.ToString.PadLeft(2, CChar("0"))
+							umaban2 = loopCnt2.ToString.PadLeft(2, CChar("0"))
 
 							kaime = umaban1 & umaban2 '買い目を求める
 							_Addkaime(Cnt).kaime = kaime
@@ -181,7 +181,7 @@ Partial Friend Class KaimeAddForm
 							' an entry for type 6 here and type 8 in the three-horse methods.
 							_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 						End If
-					Next loopCNt2
+					Next loopCnt2
 
 				End If
 
@@ -215,7 +215,7 @@ Partial Friend Class KaimeAddForm
 
 		' This is a box bet for an ordered three-horse type: every ordered triple of different
 		' checked horses. The return values are the same as for BoxTenkai2T.
-		Dim loopCnt1, loopCNt2, loopCNt3 As Integer
+		Dim loopCnt1, loopCnt2, loopCnt3 As Integer
 		Dim umaban1, umaban2, umaban3 As String
 		Dim kaime As String
 
@@ -340,21 +340,21 @@ Partial Friend Class KaimeAddForm
 
 				If umaInf(loopCnt1) = "1" Then
 					'相手馬を選ぶ
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-						If loopCnt1 <> loopCNt2 AndAlso umaInf(loopCNt2) = "1" Then
+						If loopCnt1 <> loopCnt2 AndAlso umaInf(loopCnt2) = "1" Then
 							'３頭目馬を選ぶ
-							For loopCNt3 = 1 To KeibaInfo.GetMaxKyosoSu()
+							For loopCnt3 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 								' This counts ordered triples of distinct checked horses. 4
 								' checked give 4 × 3 × 2 = 24 bets, 3 checked give 6, and fewer
 								' than 3 give none. It must match the fill condition below.
-								If loopCnt1 <> loopCNt3 AndAlso loopCNt2 <> loopCNt3 AndAlso umaInf(loopCNt3) = "1" Then
+								If loopCnt1 <> loopCnt3 AndAlso loopCnt2 <> loopCnt3 AndAlso umaInf(loopCnt3) = "1" Then
 									Cnt += 1
 								End If
-							Next loopCNt3
+							Next loopCnt3
 						End If
-					Next loopCNt2
+					Next loopCnt2
 				End If
 
 			Next loopCnt1
@@ -366,29 +366,29 @@ Partial Friend Class KaimeAddForm
 
 				If umaInf(loopCnt1) = "1" Then
 					'相手馬を選ぶ
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-						If loopCnt1 <> loopCNt2 AndAlso umaInf(loopCNt2) = "1" Then
+						If loopCnt1 <> loopCnt2 AndAlso umaInf(loopCnt2) = "1" Then
 							'３頭目馬を選ぶ
-							For loopCNt3 = 1 To KeibaInfo.GetMaxKyosoSu()
+							For loopCnt3 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-								If loopCnt1 <> loopCNt3 AndAlso loopCNt2 <> loopCNt3 AndAlso umaInf(loopCNt3) = "1" Then
+								If loopCnt1 <> loopCnt3 AndAlso loopCnt2 <> loopCnt3 AndAlso umaInf(loopCnt3) = "1" Then
 
 									Cnt += 1
 									_Addkaime(Cnt).kachishiki = 8 '３連
 									_Addkaime(Cnt).kachishikiMoji = KeibaCommander2.KeibaInfo.GetKachishikiMoji(_Addkaime(Cnt).kachishiki)
 
 									umaban1 = loopCnt1.ToString.PadLeft(2, CChar("0"))
-									umaban2 = loopCNt2.ToString.PadLeft(2, CChar("0"))
-									umaban3 = loopCNt3.ToString.PadLeft(2, CChar("0"))
+									umaban2 = loopCnt2.ToString.PadLeft(2, CChar("0"))
+									umaban3 = loopCnt3.ToString.PadLeft(2, CChar("0"))
 
 									kaime = umaban1 & umaban2 & umaban3 '買い目を求める
 									_Addkaime(Cnt).kaime = kaime
 									_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 								End If
-							Next loopCNt3
+							Next loopCnt3
 						End If
-					Next loopCNt2
+					Next loopCnt2
 				End If
 
 			Next loopCnt1
@@ -415,7 +415,7 @@ Partial Friend Class KaimeAddForm
 	''' </summary>
 	Private Function Nagashi1Tenkai2T() As Integer
 
-		Dim loopCnt1, loopCNt2 As Integer
+		Dim loopCnt1, loopCnt2 As Integer
 		Dim umaban1, umaban2 As String
 		Dim kaime As String
 
@@ -538,12 +538,12 @@ Partial Friend Class KaimeAddForm
 			For loopCnt1 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 				If umaInf(loopCnt1) = "1" Then
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 						' The partner is every other horse number up to GetMaxKyosoSu(), whether
 						' its box is checked or not, and only the axis must be checked. One axis
 						' in an 18-horse race gives 17 bets, two axes give 34.
-						If loopCnt1 <> loopCNt2 Then
+						If loopCnt1 <> loopCnt2 Then
 							Cnt = Cnt + 1
 						End If
 					Next
@@ -557,21 +557,21 @@ Partial Friend Class KaimeAddForm
 
 				If umaInf(loopCnt1) = "1" Then
 					'相手馬を選ぶ
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-						If loopCnt1 <> loopCNt2 Then
+						If loopCnt1 <> loopCnt2 Then
 							Cnt = Cnt + 1
 							_Addkaime(Cnt).kachishiki = 6 'バーグ
 							_Addkaime(Cnt).kachishikiMoji = KeibaCommander2.KeibaInfo.GetKachishikiMoji(_Addkaime(Cnt).kachishiki)
 
 							umaban1 = loopCnt1.ToString.PadLeft(2, CChar("0"))
-							umaban2 = loopCNt2.ToString.PadLeft(2, CChar("0"))
+							umaban2 = loopCnt2.ToString.PadLeft(2, CChar("0"))
 
 							kaime = umaban1 & umaban2 '買い目を求める
 							_Addkaime(Cnt).kaime = kaime
 							_Addkaime(Cnt).choseimaeKonyuOdds = OddsCom.GetOddsValue(_Addkaime(Cnt).kachishiki, _Addkaime(Cnt).kaime, _OddsMoji(_Addkaime(Cnt).kachishiki))
 						End If
-					Next loopCNt2
+					Next loopCnt2
 
 				End If
 
@@ -600,7 +600,7 @@ Partial Friend Class KaimeAddForm
 	''' </summary>
 	Private Function Nagashi1Tenkai3T() As Integer
 
-		Dim loopCnt1, loopCNt2, loopCnt3 As Integer
+		Dim loopCnt1, loopCnt2, loopCnt3 As Integer
 		Dim umaban1, umaban2, umaban3 As String
 		Dim kaime As String
 
@@ -723,15 +723,15 @@ Partial Friend Class KaimeAddForm
 			For loopCnt1 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 				If umaInf(loopCnt1) = "1" Then
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 						' Only the axis in first place must be checked; second and third are any
 						' two other distinct horse numbers. One axis with 18 runners gives 17 × 16
 						' = 272 bets.
-						If loopCnt1 <> loopCNt2 Then
+						If loopCnt1 <> loopCnt2 Then
 							For loopCnt3 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-								If loopCnt1 <> loopCnt3 AndAlso loopCNt2 <> loopCnt3 Then
+								If loopCnt1 <> loopCnt3 AndAlso loopCnt2 <> loopCnt3 Then
 									Cnt = Cnt + 1
 								End If
 							Next
@@ -745,19 +745,19 @@ Partial Friend Class KaimeAddForm
 
 				If umaInf(loopCnt1) = "1" Then
 
-					For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+					For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-						If loopCnt1 <> loopCNt2 Then
+						If loopCnt1 <> loopCnt2 Then
 
 							For loopCnt3 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-								If loopCnt1 <> loopCnt3 AndAlso loopCNt2 <> loopCnt3 Then
+								If loopCnt1 <> loopCnt3 AndAlso loopCnt2 <> loopCnt3 Then
 									Cnt = Cnt + 1
 									_Addkaime(Cnt).kachishiki = 8 '３連
 									_Addkaime(Cnt).kachishikiMoji = KeibaCommander2.KeibaInfo.GetKachishikiMoji(_Addkaime(Cnt).kachishiki)
 
 									umaban1 = loopCnt1.ToString.PadLeft(2, CChar("0"))
-									umaban2 = loopCNt2.ToString.PadLeft(2, CChar("0"))
+									umaban2 = loopCnt2.ToString.PadLeft(2, CChar("0"))
 									umaban3 = loopCnt3.ToString.PadLeft(2, CChar("0"))
 
 									kaime = umaban1 & umaban2 & umaban3 '買い目を求める
@@ -772,7 +772,7 @@ Partial Friend Class KaimeAddForm
 
 						End If
 
-					Next loopCNt2
+					Next loopCnt2
 				End If
 			Next loopCnt1
 
@@ -797,7 +797,7 @@ Partial Friend Class KaimeAddForm
 	'########################################################################################
 	Private Function Nagashi2Tenkai2T() As Integer
 
-		Dim loopCnt1, loopCNt2 As Integer
+		Dim loopCnt1, loopCnt2 As Integer
 		Dim umaban1, umaban2 As String
 		Dim kaime As String
 
@@ -920,11 +920,11 @@ Partial Friend Class KaimeAddForm
 			' second horse must be checked. With 18 runners and horses 3 and 9 checked this gives
 			' 2 × 17 = 34 bets, including 03-09 and 09-03.
 			For loopCnt1 = 1 To KeibaInfo.GetMaxKyosoSu()
-				For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+				For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
 					' This must match the fill condition below. Both operands of And are
-					' evaluated, which is harmless here because loopCNt2 is always a valid index.
-					If loopCnt1 <> loopCNt2 And umaInf(loopCNt2) = "1" Then
+					' evaluated, which is harmless here because loopCnt2 is always a valid index.
+					If loopCnt1 <> loopCnt2 And umaInf(loopCnt2) = "1" Then
 						Cnt = Cnt + 1
 					End If
 
@@ -937,15 +937,15 @@ Partial Friend Class KaimeAddForm
 			'軸２頭目の開始
 			For loopCnt1 = 1 To KeibaInfo.GetMaxKyosoSu()
 				'相手馬を選ぶ
-				For loopCNt2 = 1 To KeibaInfo.GetMaxKyosoSu()
+				For loopCnt2 = 1 To KeibaInfo.GetMaxKyosoSu()
 
-					If loopCnt1 <> loopCNt2 And umaInf(loopCNt2) = "1" Then
+					If loopCnt1 <> loopCnt2 And umaInf(loopCnt2) = "1" Then
 						Cnt = Cnt + 1
 						_Addkaime(Cnt).kachishiki = 6 'バーグ
 						_Addkaime(Cnt).kachishikiMoji = KeibaCommander2.KeibaInfo.GetKachishikiMoji(_Addkaime(Cnt).kachishiki)
 
 						umaban1 = loopCnt1.ToString.PadLeft(2, CChar("0"))
-						umaban2 = loopCNt2.ToString.PadLeft(2, CChar("0"))
+						umaban2 = loopCnt2.ToString.PadLeft(2, CChar("0"))
 
 						kaime = umaban1 & umaban2 '買い目を求める
 						_Addkaime(Cnt).kaime = kaime
@@ -953,7 +953,7 @@ Partial Friend Class KaimeAddForm
 
 					End If
 
-				Next loopCNt2
+				Next loopCnt2
 
 			Next loopCnt1
 

@@ -81,7 +81,7 @@ Public Class DBAccess
     ''' instead of the smallest. The widest odds field read is 7 digits, and 9999999 / 10 = 999999.9
     ''' stays below this.
     ''' </summary>
-    Dim OddMax As Decimal = 9999999.9D
+    Dim OddsMax As Decimal = 9999999.9D
 
     ''' <summary>
     ''' Decodes the newest odds snapshot of bet type pKachishiki (1 to 8) for one race into a
@@ -157,7 +157,7 @@ Public Class DBAccess
                                         ' The raw value is divided by 10, so 123 gives 12.3.
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 2, 4) / 10
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -166,7 +166,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 2, 4) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -227,14 +227,14 @@ Public Class DBAccess
                                         ret(i).kaimeMoji = ret(i).kaime
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 2, 4) / 10
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 2, 4) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -289,7 +289,7 @@ Public Class DBAccess
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 2, 5) / 10
 
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -297,7 +297,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 2, 5) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -351,7 +351,7 @@ Public Class DBAccess
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 4, 6) / 10
 
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -359,7 +359,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 4, 6) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -410,7 +410,7 @@ Public Class DBAccess
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 4, 5) / 10
 
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -418,7 +418,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 4, 5) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -468,7 +468,7 @@ Public Class DBAccess
                                         ret(i).kaimeMoji = Mid(ret(i).kaime, 1, 2) & "-" & Mid(ret(i).kaime, 3, 2)
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 4, 6) / 10
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -476,7 +476,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 4, 6) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -528,7 +528,7 @@ Public Class DBAccess
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 6, 6) / 10
 
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -536,7 +536,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 6, 6) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If
@@ -589,7 +589,7 @@ Public Class DBAccess
                                         ret(i).odds = byte2Int(vByte, vHenjyoPos + 6, 7) / 10
 
                                         If ret(i).odds = 0 Then
-                                            ret(i).sortOdds = OddMax
+                                            ret(i).sortOdds = OddsMax
                                         Else
                                             ret(i).sortOdds = ret(i).odds
                                         End If
@@ -597,7 +597,7 @@ Public Class DBAccess
                                         ret(i).konyuOdds = byte2Int(vByte, vHenjyoPos + 6, 7) / 10
 
                                         If ret(i).konyuOdds = 0 Then
-                                            ret(i).konyuSortOdds = OddMax
+                                            ret(i).konyuSortOdds = OddsMax
                                         Else
                                             ret(i).konyuSortOdds = ret(i).konyuOdds
                                         End If

@@ -9,7 +9,7 @@ Public Class DBAccessChokyoWood
     Public Sub EntryData(ByVal pbyteData() As Byte)
         Try
             Dim Trecen As String = TypeChangeCom.byte2str(pbyteData, 12, 1)
-            Dim ChokyoYmdHis As String = TypeChangeCom.byte2str(pbyteData, 13, 8)
+            Dim ChokyoYmd As String = TypeChangeCom.byte2str(pbyteData, 13, 8)
             Dim ChokyoHHMM As String = TypeChangeCom.byte2str(pbyteData, 21, 4)
             ' The key fields fill bytes 12 through 34. Corse, BabaMawari and Yobi follow at 35, 36
             ' and 37.
@@ -24,7 +24,7 @@ Public Class DBAccessChokyoWood
             Using dbcon As SQLite.SQLiteConnection = DBManager.GetConnectDB()
                 Using da As New SQLite.SQLiteDataAdapter(sql.ToString, dbcon)
                     da.SelectCommand.Parameters.AddWithValue("@TrecenKbn", Trecen)
-                    da.SelectCommand.Parameters.AddWithValue("@ChokyoYYYYMMDD", ChokyoYmdHis)
+                    da.SelectCommand.Parameters.AddWithValue("@ChokyoYYYYMMDD", ChokyoYmd)
                     da.SelectCommand.Parameters.AddWithValue("@ChokyoHHMM", ChokyoHHMM)
                     da.SelectCommand.Parameters.AddWithValue("@KettoNo", KettoNo)
                     Using dt As New DataTable
@@ -54,7 +54,7 @@ Public Class DBAccessChokyoWood
                                 ' Rows(0) is this new row only because the table came back empty.
                                 dt.Rows.Add()
                                 dt.Rows(0)("TrecenKbn") = Trecen
-                                dt.Rows(0)("ChokyoYYYYMMDD") = ChokyoYmdHis
+                                dt.Rows(0)("ChokyoYYYYMMDD") = ChokyoYmd
                                 dt.Rows(0)("ChokyoHHMM") = ChokyoHHMM
                                 dt.Rows(0)("KettoNo") = KettoNo
                                 updflg = 1

@@ -20,7 +20,7 @@ Public Class DBAccessRace
             ' Both halves are fixed 4-character slices, so the joined key is always 8 characters
             ' in yyyyMMdd order. CreateScheduleDaigaeData compares it as text against today's date
             ' in that same format.
-            Dim strKaisaiBi As String = strKaisaibiYYYY + strKaisaibiMMDD
+            Dim strKaisaibi As String = strKaisaibiYYYY + strKaisaibiMMDD
 
             'キーの情報をセット
             Dim strKaijyoNo As String = TypeChangeCom.byte2str(pbyteData, 20, 2)
@@ -52,7 +52,7 @@ Public Class DBAccessRace
                 Using daDB As New SQLite.SQLiteDataAdapter(sbSQL.ToString, cnDB)
                     daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibiyyyy", strKaisaibiYYYY)
                     daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibimmdd", strKaisaibiMMDD)
-                    daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibi", strKaiSaibi)
+                    daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibi", strKaisaibi)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoNo", strKaijyoNo)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoKai", strKaijyoKai)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoNichime", strKaijyoNichime)
@@ -100,7 +100,7 @@ Public Class DBAccessRace
                                 ' Key columns are written only for a new row. An existing row
                                 ' already holds the same values from the select.
                                 dt.Rows(0)("Kaisaibimmdd") = strKaisaibiMMDD
-                                dt.Rows(0)("Kaisaibi") = strKaiSaibi
+                                dt.Rows(0)("Kaisaibi") = strKaisaibi
                                 dt.Rows(0)("KaijyoNo") = strKaijyoNo
                                 dt.Rows(0)("KaijyoKai") = strKaijyoKai
                                 dt.Rows(0)("KaijyoNichime") = strKaijyoNichime

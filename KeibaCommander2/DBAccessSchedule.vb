@@ -15,7 +15,7 @@ Public Class DBAccessSchedule
             '開催日を作成
             Dim strKaisaibiYYYY As String = TypeChangeCom.byte2str(pbyteData, 12, 4)
             Dim strKaisaibiMMDD As String = TypeChangeCom.byte2str(pbyteData, 16, 4)
-            Dim strKaisaiBi As String = strKaisaibiYYYY + strKaisaibiMMDD
+            Dim strKaisaibi As String = strKaisaibiYYYY + strKaisaibiMMDD
 
             'キーの情報をセット
             Dim strKaijyoNo As String = TypeChangeCom.byte2str(pbyteData, 20, 2)
@@ -43,7 +43,7 @@ Public Class DBAccessSchedule
                 Using daDB As New SQLite.SQLiteDataAdapter(sbSQL.ToString, cnDB)
                     daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibiyyyy", strKaisaibiYYYY)
                     daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibimmdd", strKaisaibiMMDD)
-                    daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibi", strKaiSaibi)
+                    daDB.SelectCommand.Parameters.AddWithValue("@Kaisaibi", strKaisaibi)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoNo", strKaijyoNo)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoKai", strKaijyoKai)
                     daDB.SelectCommand.Parameters.AddWithValue("@KaijyoNichime", strKaijyoNichime)
@@ -87,7 +87,7 @@ Public Class DBAccessSchedule
                                 'キー情報を設定する
                                 dt.Rows(0)("Kaisaibiyyyy") = strKaisaibiYYYY
                                 dt.Rows(0)("Kaisaibimmdd") = strKaisaibiMMDD
-                                dt.Rows(0)("Kaisaibi") = strKaiSaibi
+                                dt.Rows(0)("Kaisaibi") = strKaisaibi
                                 dt.Rows(0)("KaijyoNo") = strKaijyoNo
                                 dt.Rows(0)("KaijyoKai") = strKaijyoKai
                                 dt.Rows(0)("KaijyoNichime") = strKaijyoNichime

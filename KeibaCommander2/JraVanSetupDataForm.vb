@@ -735,10 +735,10 @@ Friend Class JraVanSetupDataForm
                 Dim fName As String = ""
 
                 Dim recType As String
-                Dim monthDay As String
+                Dim raceNo As String
                 Dim wtopStr As String
                 Dim kaisaiYmd As String
-                Dim rrArr As String
+                Dim umaban As String
 
                 Dim intJVGets As Integer = 0
                 Do
@@ -750,7 +750,7 @@ Friend Class JraVanSetupDataForm
                         If recType = "RA" Then
                             kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                             wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                            monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                            raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                             wComp.Clear()
                             wComp.Append(iDataSpec)
@@ -768,7 +768,7 @@ Friend Class JraVanSetupDataForm
                             wSsR.Append(":")
                             wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                             wNum.Clear()
-                            wNum.Append(monthDay)
+                            wNum.Append(raceNo)
                             wNum.Append("R")
                             ' Venue codes "01" to "10" are always stored; any other code is stored
                             ' only when KAIGAI_CHIHO_TorikomiFlg is 1. The comparison works on
@@ -788,8 +788,8 @@ Friend Class JraVanSetupDataForm
                         ElseIf recType = "SE" Then
                             kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                             wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                            monthDay = TypeChangeCom.byte2str(buff, 26, 2)
-                            rrArr = TypeChangeCom.byte2str(buff, 29, 2)
+                            raceNo = TypeChangeCom.byte2str(buff, 26, 2)
+                            umaban = TypeChangeCom.byte2str(buff, 29, 2)
 
                             wComp.Clear()
                             wComp.Append(iDataSpec)
@@ -807,10 +807,10 @@ Friend Class JraVanSetupDataForm
                             wSsR.Append(":")
                             wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                             wNum.Clear()
-                            wNum.Append(monthDay)
+                            wNum.Append(raceNo)
                             wNum.Append("R")
                             wKbn.Clear()
-                            wKbn.Append(rrArr)
+                            wKbn.Append(umaban)
                             wKbn.Append(":")
                             ' The 36 characters at 41 are appended after the code for display
                             ' only.
@@ -821,7 +821,7 @@ Friend Class JraVanSetupDataForm
                                 ' Rows whose two characters at 29 are "00" are neither shown nor
                                 ' stored. This is checked only after the venue rule lets the row
                                 ' through.
-                                If rrArr <> "00" Then
+                                If umaban <> "00" Then
                                     Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), wKbn.ToString())
                                     Call DBAccessUmaRace.EntryUmaRace(buff)
                                 End If
@@ -835,7 +835,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.HR_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -853,7 +853,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessHarai.EntryHarai(buff)
@@ -881,7 +881,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O1_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -899,7 +899,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOddsTFWAKUJK.EntryOddsTFWAKUJK(buff)
@@ -912,7 +912,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O2_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -930,7 +930,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOdds2RFJK.EntryOdds2RFJK(buff)
@@ -943,7 +943,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O3_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -961,7 +961,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOddsWide.EntryOddsWideJK(buff)
@@ -974,7 +974,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O4_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -992,7 +992,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOdds2RT.EntryOdds2RTJK(buff)
@@ -1005,7 +1005,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O5_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -1023,7 +1023,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOdds3RF.EntryOdds3RFJK(buff)
@@ -1036,7 +1036,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.ODDS_TorikomiFlg = 1 AndAlso JraVanSetInfo.O6_TorikomiFlg = 1 Then
                                 kaisaiYmd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -1054,7 +1054,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessOdds3RT.EntryOdds3RTJK(buff)
@@ -1263,7 +1263,7 @@ Friend Class JraVanSetupDataForm
                 Dim fName As String = ""
 
                 Dim recType As String
-                Dim monthDay As String
+                Dim raceNo As String
                 Dim wtopStr As String
                 Dim wOthercd As String
                 Dim siStr As String
@@ -1352,7 +1352,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.KAIGAI_CHIHO_TorikomiFlg = 1 Then
                                 yyyamdd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
 
                                 wComp.Clear()
                                 wComp.Append(iDataSpec)
@@ -1370,7 +1370,7 @@ Friend Class JraVanSetupDataForm
                                 wSsR.Append(":")
                                 wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                 wNum.Clear()
-                                wNum.Append(monthDay)
+                                wNum.Append(raceNo)
                                 wNum.Append("R")
                                 Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wSsR.ToString(), wNum.ToString(), "")
                                 Call DBAccessRace.EntryRace(buff)
@@ -1382,7 +1382,7 @@ Friend Class JraVanSetupDataForm
                             If JraVanSetInfo.KAIGAI_CHIHO_TorikomiFlg = 1 Then
                                 yyyamdd = TypeChangeCom.byte2str(buff, 12, 8)
                                 wtopStr = TypeChangeCom.byte2str(buff, 20, 2)
-                                monthDay = TypeChangeCom.byte2str(buff, 26, 2)
+                                raceNo = TypeChangeCom.byte2str(buff, 26, 2)
                                 HeiyouKubun = TypeChangeCom.byte2str(buff, 29, 2)
 
                                 ' Same "00" rule as the SE branch in GetJraVanDataRACE: such rows
@@ -1404,7 +1404,7 @@ Friend Class JraVanSetupDataForm
                                     wSsR.Append(":")
                                     wSsR.Append(KeibaInfo.GetKaijyoName(wtopStr))
                                     wNum.Clear()
-                                    wNum.Append(monthDay)
+                                    wNum.Append(raceNo)
                                     wNum.Append("R")
                                     wKbn.Clear()
                                     wKbn.Append(HeiyouKubun)
@@ -1815,9 +1815,9 @@ Friend Class JraVanSetupDataForm
                 Dim fName As String = ""
 
                 Dim recType As String
-                Dim burmon As String
-                Dim kyobaName As String
-                Dim hureName As String
+                Dim kaijyoNo As String
+                Dim kyori As String
+                Dim trackCd As String
 
                 Dim intJVGets As Integer = 0
                 Do
@@ -1831,23 +1831,23 @@ Friend Class JraVanSetupDataForm
                             ' The two characters at 12 are a code for GetKaijyoName. The four at
                             ' 14 are shown with an "m" suffix. The two at 18 go to GetTrackName
                             ' together with the constant 1.
-                            burmon = TypeChangeCom.byte2str(buff, 12, 2)
-                            kyobaName = TypeChangeCom.byte2str(buff, 14, 4)
-                            hureName = TypeChangeCom.byte2str(buff, 18, 2)
+                            kaijyoNo = TypeChangeCom.byte2str(buff, 12, 2)
+                            kyori = TypeChangeCom.byte2str(buff, 14, 4)
+                            trackCd = TypeChangeCom.byte2str(buff, 18, 2)
 
                             wComp.Clear()
                             wComp.Append(iDataSpec)
                             wComp.Append(":")
                             wComp.Append(recType)
                             wRcDate.Clear()
-                            wRcDate.Append(burmon)
+                            wRcDate.Append(kaijyoNo)
                             wRcDate.Append(":")
-                            wRcDate.Append(KeibaInfo.GetKaijyoName(burmon))
+                            wRcDate.Append(KeibaInfo.GetKaijyoName(kaijyoNo))
                             wRcTime.Clear()
-                            wRcTime.Append(kyobaName.ToString())
+                            wRcTime.Append(kyori)
                             wRcTime.Append("m")
                             wSsR.Clear()
-                            wSsR.Append(KeibaInfo.GetTrackName(1, hureName))
+                            wSsR.Append(KeibaInfo.GetTrackName(1, trackCd))
                             Call SetDspMsg(wComp.ToString(), wRcDate.ToString(), wRcTime.ToString(), _
                                            wSsR.ToString(), "")
                             Call DBAccessCourse.EntryData(buff)
@@ -2035,7 +2035,7 @@ Friend Class JraVanSetupDataForm
                 Dim fName As String = ""
 
                 Dim recType As String
-                Dim sentouTorscn As String
+                Dim trecenKbn As String
                 Dim choukyouYmd As String
                 Dim choukyouHms As String
                 Dim kettoTourokuBanngou As String
@@ -2052,7 +2052,7 @@ Friend Class JraVanSetupDataForm
                             ' Record layout used for the label: one character at 12, eight at 13,
                             ' four at 21 and ten at 25. The WC records in GetJraVanDataWOOD use
                             ' the same layout.
-                            sentouTorscn = TypeChangeCom.byte2str(buff, 12, 1)
+                            trecenKbn = TypeChangeCom.byte2str(buff, 12, 1)
                             choukyouYmd = TypeChangeCom.byte2str(buff, 13, 8)
                             choukyouHms = TypeChangeCom.byte2str(buff, 21, 4)
                             kettoTourokuBanngou = TypeChangeCom.byte2str(buff, 25, 10)
@@ -2063,7 +2063,7 @@ Friend Class JraVanSetupDataForm
                             wComp.Append(recType)
                             wRcDate.Clear()
                             wRcDate.Append("トレセン区分:")
-                            wRcDate.Append(sentouTorscn)
+                            wRcDate.Append(trecenKbn)
                             wRcTime.Clear()
                             wRcTime.Append("調教日:")
                             wRcTime.Append(choukyouYmd)
@@ -2261,7 +2261,7 @@ Friend Class JraVanSetupDataForm
                 Dim fName As String = ""
 
                 Dim recType As String
-                Dim sentouTorscn As String
+                Dim trecenKbn As String
                 Dim choukyouYmd As String
                 Dim choukyouHms As String
                 Dim kettoTourokuBanngou As String
@@ -2275,7 +2275,7 @@ Friend Class JraVanSetupDataForm
                         Call SetDspFileName(fName)
                         If recType = "WC" Then
 
-                            sentouTorscn = TypeChangeCom.byte2str(buff, 12, 1)
+                            trecenKbn = TypeChangeCom.byte2str(buff, 12, 1)
                             choukyouYmd = TypeChangeCom.byte2str(buff, 13, 8)
                             choukyouHms = TypeChangeCom.byte2str(buff, 21, 4)
                             kettoTourokuBanngou = TypeChangeCom.byte2str(buff, 25, 10)
@@ -2286,7 +2286,7 @@ Friend Class JraVanSetupDataForm
                             wComp.Append(recType)
                             wRcDate.Clear()
                             wRcDate.Append("トレセン区分:")
-                            wRcDate.Append(sentouTorscn)
+                            wRcDate.Append(trecenKbn)
                             wRcTime.Clear()
                             wRcTime.Append("調教日:")
                             wRcTime.Append(choukyouYmd)
@@ -2351,7 +2351,7 @@ Friend Class JraVanSetupDataForm
     ''' Runs on Shown rather than in the constructor, so the form is on screen before the blocking
     ''' download starts. The form closes afterwards whatever the outcome.
     ''' </summary>
-    Private Sub JraVanDataForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub JraVanSetupDataForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         If _Mode = 0 Then
             Try
                 Call GetJraVanData()
@@ -2415,7 +2415,7 @@ Friend Class JraVanSetupDataForm
     ''' Closes JV-Link on every way out, including closes from BtnOK, the Shown handler and the
     ''' close box. The fetch methods also call JVClose in their own Finally.
     ''' </summary>
-    Private Sub JraVanDataForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub JraVanSetupDataForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Try
             _AxJVLink.JVClose()

@@ -341,7 +341,7 @@ Friend Class KishuRirekiForm
 
             Dim Umaban As String
             Dim Jyuni As Integer
-            Dim Ketto As String
+            Dim kyosoMeiRyakusho10 As String
             Dim GradeCD As String
             Dim Ijyo As String
             Dim TorokuTosu As Integer
@@ -376,7 +376,7 @@ Friend Class KishuRirekiForm
 
                     Jyuni = TypeChangeCom.DBNull2Int(dt.Rows(0)("KakuteiJyuni"))
                     Ijyo = TypeChangeCom.DBNull2Str(dt.Rows(0)("IjyoCD"))
-                    Ketto = TypeChangeCom.DBNull2Str(dt.Rows(0)("KyosoMeiRyakusho10"))
+                    kyosoMeiRyakusho10 = TypeChangeCom.DBNull2Str(dt.Rows(0)("KyosoMeiRyakusho10"))
                     Syubetsu = TypeChangeCom.DBNull2Str(dt.Rows(0)("KyosoShubetuCD"))
                     JyuryoShubetsu = TypeChangeCom.DBNull2Str(dt.Rows(0)("JyuryoShubetsuCD"))
                     JyuryoShubetsuName = KeibaInfo.GetJyuryoName(JyuryoShubetsu)
@@ -393,8 +393,8 @@ Friend Class KishuRirekiForm
 
                     JyokenCode = TypeChangeCom.DBNull2Str(dt.Rows(0)("KyosoJyokenCDSaijyakunen"))
                     ''レース名から、年齢制限、地方、海外を削除。なければクラス名称
-                    If Ketto <> "" Then
-                        SyubetuJyoken = Ketto
+                    If kyosoMeiRyakusho10 <> "" Then
+                        SyubetuJyoken = kyosoMeiRyakusho10
                     Else
                         SyubetuJyoken = KeibaInfo.GetSyubetuName2(Syubetsu) & " " & KeibaInfo.GetJyokenName3(JyokenCode)
                     End If
@@ -605,7 +605,7 @@ Friend Class KishuRirekiForm
 
             Dim Umaban As String
             Dim Jyuni As Integer
-            Dim Ketto As String
+            Dim kyosoMeiRyakusho10 As String
             Dim GradeCD As String
             Dim Ijyo As String
             Dim TorokuTosu As Integer
@@ -654,7 +654,7 @@ Friend Class KishuRirekiForm
 
                     Jyuni = TypeChangeCom.DBNull2Int(dt.Rows(ii)("KakuteiJyuni"))
                     Ijyo = TypeChangeCom.DBNull2Str(dt.Rows(ii)("IjyoCD"))
-                    Ketto = TypeChangeCom.DBNull2Str(dt.Rows(ii)("KyosoMeiRyakusho10"))
+                    kyosoMeiRyakusho10 = TypeChangeCom.DBNull2Str(dt.Rows(ii)("KyosoMeiRyakusho10"))
                     Syubetsu = TypeChangeCom.DBNull2Str(dt.Rows(ii)("KyosoShubetuCD"))
 
                     JyuryoShubetsu = TypeChangeCom.DBNull2Str(dt.Rows(ii)("JyuryoShubetsuCD"))
@@ -672,8 +672,8 @@ Friend Class KishuRirekiForm
                     JyokenCode = TypeChangeCom.DBNull2Str(dt.Rows(ii)("KyosoJyokenCDSaijyakunen"))
 
                     ''レース名から、年齢制限、地方、海外を削除。なければクラス名称
-                    If Ketto <> "" Then
-                        SyubetuJyoken = Ketto
+                    If kyosoMeiRyakusho10 <> "" Then
+                        SyubetuJyoken = kyosoMeiRyakusho10
                     Else
                         SyubetuJyoken = KeibaInfo.GetSyubetuName2(Syubetsu) & " " & KeibaInfo.GetJyokenName3(JyokenCode)
                     End If

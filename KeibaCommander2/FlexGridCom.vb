@@ -74,13 +74,13 @@ Module FlexGridCom
         ' A row or column index at or past Rows.Count or Cols.Count ends the handler before
         ' GetCellStyle or SetCellStyle is reached. These module Subs have no Handles clause, so
         ' they run only for grids that attach them.
-        If CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Row >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Rows.Count OrElse CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Col >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Cols.Count Then
+        If e.Row >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Rows.Count OrElse e.Col >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Cols.Count Then
             Return
         End If
         'セルの種類判定
         With CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
-            Dim Col As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Col
-            Dim Row As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Row
+            Dim Col As Integer = e.Col
+            Dim Row As Integer = e.Row
             Dim Cs As CellStyle = .GetCellStyle(Row, Col)
             If Not Cs Is Nothing Then
                 ' Hover switches only the pairs NormalBtn/FocusBtn and Big.NormalBtn/Big.FocusBtn.
@@ -101,8 +101,8 @@ Module FlexGridCom
         With CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
             ' Only the four button styles are drawn here. Any other cell, including the Del and
             ' Ref buttons, falls through untouched and gets no outline.
-            Dim Col As Integer = CType(e, C1.Win.C1FlexGrid.OwnerDrawCellEventArgs).Col
-            Dim Row As Integer = CType(e, C1.Win.C1FlexGrid.OwnerDrawCellEventArgs).Row
+            Dim Col As Integer = e.Col
+            Dim Row As Integer = e.Row
             Dim Cs As CellStyle = .GetCellStyle(Row, Col)
             If Not Cs Is Nothing Then
                 'NormalBtn・FocusBtn
@@ -153,13 +153,13 @@ Module FlexGridCom
     Public Sub C1FlexGrid_MouseLeaveCell(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
         ' This mirrors MouseEnterCell, putting focused buttons back to their normal style behind
         ' the same index guard.
-        If CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Row >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Rows.Count OrElse CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Col >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Cols.Count Then
+        If e.Row >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Rows.Count OrElse e.Col >= CType(sender, C1.Win.C1FlexGrid.C1FlexGridBase).Cols.Count Then
             Return
         End If
         'セルの種類判定
         With CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
-            Dim Col As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Col
-            Dim Row As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Row
+            Dim Col As Integer = e.Col
+            Dim Row As Integer = e.Row
             Dim Cs As CellStyle = .GetCellStyle(Row, Col)
             If Not Cs Is Nothing Then
                 If Cs.Name.Equals("FocusBtn") Then .SetCellStyle(Row, Col, "NormalBtn")
@@ -182,8 +182,8 @@ Module FlexGridCom
         'セルの種類判定
         With CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
             ' Setting Cancel stops the edit before the editor opens.
-            Dim Col As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Col
-            Dim Row As Integer = CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Row
+            Dim Col As Integer = e.Col
+            Dim Row As Integer = e.Row
             Dim Cs As CellStyle = .GetCellStyle(Row, Col)
             If Not Cs Is Nothing Then
                 ' A cell can be edited only when its style name contains "Input." somewhere in it,
@@ -191,11 +191,11 @@ Module FlexGridCom
                 ' Input.Right.Decimal, Input.Right.Integer and both Input.CheckBox styles.
                 ' Renaming one of those styles, or giving a new editable style a name without
                 ' "Input.", changes which cells accept edits.
-                If Not Cs.Name.Contains("Input.") Then CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Cancel = True
+                If Not Cs.Name.Contains("Input.") Then e.Cancel = True
             Else
                 ' A cell with no style of its own is never editable. Every cell meant for input
                 ' must be given one of the Input styles.
-                CType(e, C1.Win.C1FlexGrid.RowColEventArgs).Cancel = True
+                e.Cancel = True
             End If
         End With
     End Sub

@@ -54,7 +54,7 @@ Friend Class JraVanSokuhoDataForm
             End
         End If
 
-        Me.Text = CStr(Mid(_Kaisaibi, 1, 4)) & "年" & Mid(_Kaisaibi, 5, 2) & "月" & Mid(_Kaisaibi, 7, 2) & "日　速報系データ取得中・・・"
+        Me.Text = Mid(_Kaisaibi, 1, 4) & "年" & Mid(_Kaisaibi, 5, 2) & "月" & Mid(_Kaisaibi, 7, 2) & "日　速報系データ取得中・・・"
 
     End Sub
 

@@ -58,12 +58,9 @@ Partial Friend Class KaimeAddForm
     Private Sub BtnBoxTenkai2RT_Click(sender As Object, e As EventArgs) Handles BtnBoxTenkai2RT.Click
         Try
 
-            Dim ans As Integer
-
-            ans = BoxTenkai2T()
             ' Only a return value of 1 closes the dialog as OK. Any other value keeps the form
             ' open with the checkboxes as they were, so the user can change them and try again.
-            If ans = 1 Then
+            If BoxTenkai2T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
@@ -75,10 +72,7 @@ Partial Friend Class KaimeAddForm
 
     Private Sub BtnNagashi1Tenkai2RT_Click(sender As Object, e As EventArgs) Handles BtnNagashi1Tenkai2RT.Click
         Try
-            Dim ans As Integer
-
-            ans = Nagashi1Tenkai2T()
-            If ans = 1 Then
+            If Nagashi1Tenkai2T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
@@ -89,11 +83,7 @@ Partial Friend Class KaimeAddForm
 
     Private Sub BtnNagashi1Tenkai3RT_Click(sender As Object, e As EventArgs) Handles BtnNagashi1Tenkai3RT.Click
         Try
-            Dim ans As Integer
-
-
-            ans = Nagashi1Tenkai3T()
-            If ans = 1 Then
+            If Nagashi1Tenkai3T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
@@ -105,9 +95,7 @@ Partial Friend Class KaimeAddForm
 
     Private Sub BtnNagashi2Tenkai2RT_Click(sender As Object, e As EventArgs) Handles BtnNagashi2Tenkai2RT.Click
         Try
-            Dim ans As Integer
-            ans = Nagashi2Tenkai2T()
-            If ans = 1 Then
+            If Nagashi2Tenkai2T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
@@ -119,10 +107,7 @@ Partial Friend Class KaimeAddForm
 
     Private Sub BtnNagashi2Tenkai3RT_Click(sender As Object, e As EventArgs) Handles BtnNagashi2Tenkai3RT.Click
         Try
-            Dim ans As Integer
-
-            ans = Nagashi2Tenkai3T()
-            If ans = 1 Then
+            If Nagashi2Tenkai3T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If
@@ -134,10 +119,7 @@ Partial Friend Class KaimeAddForm
 
     Private Sub BtnBoxTenkai3RT_Click(sender As Object, e As EventArgs) Handles BtnBoxTenkai3RT.Click
         Try
-            Dim ans As Integer
-
-            ans = BoxTenkai3T()
-            If ans = 1 Then
+            If BoxTenkai3T() = 1 Then
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             End If

@@ -1288,9 +1288,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub ToolStripButtonJRA_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButtonJRA.Click
-        Dim nUrl As String
-        nUrl = "http://www.jra.go.jp/"
-        WebCom.WebNavigate1(nUrl)
+        WebCom.WebNavigate1("http://www.jra.go.jp/")
 
     End Sub
 

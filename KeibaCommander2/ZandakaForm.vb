@@ -392,7 +392,7 @@ Friend Class ZandakaForm
             e.Graphics.FillRectangle(Brushes.BurlyWood, vLeft, vTop, vWidth, vHeight)
 
             'Panel2
-            vTop = INFO1_OFFSET_TOP + HEIGHT_INFO_CELL + WIDTH_INFO_INTERVAL
+            vTop = INFO1_OFFSET_TOP + HEIGHT_INFO_CELL + HEIGHT_INFO_INTERVAL
             ' Panel2 sits behind the three row titles, from top 49 (15 + 33 + 1): width 122,
             ' height 103.
             vLeft = INFO1_OFFSET_LEFT

@@ -283,8 +283,8 @@ Public Class Umaca
                 convert3(17) = "8"
                 convert3(18) = "4"
 
-                For pKaimeCount As Integer = 1 To UBound(pKaime)
-                    pKaime(pKaimeCount).tohyoFlg = 0
+                For kaimeCnt As Integer = 1 To UBound(pKaime)
+                    pKaime(kaimeCnt).tohyoFlg = 0
                 Next
 
                 uh = ""
@@ -456,11 +456,11 @@ Public Class Umaca
 
                 kensu_num = 0
 
-                Dim RetryCount As Integer = 0
+                Dim SoshinKai As Integer = 0
 
                 Do
 
-                    RetryCount += 1
+                    SoshinKai += 1
 
                     buy_meisai_point = 0
                     p_value = ""
@@ -482,7 +482,7 @@ Public Class Umaca
                                         buy_num = buy_num + Long.Parse(convert1(CInt(pKaime(kensu_num).kaime)), System.Globalization.NumberStyles.HexNumber)
                                     Else
                                         errMsg = "買目の投票方式が対応していません。"
-                                        If RetryCount >= 2 Then Throw New BetException("9", CType((RetryCount - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
+                                        If SoshinKai >= 2 Then Throw New BetException("9", CType((SoshinKai - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
                                         Throw New BetException("4", errMsg)
                                     End If
                                 Case 3
@@ -706,9 +706,7 @@ Public Class Umaca
                     '3回目送信(投票用QRコード作成)
                     Try
 
-                        Dim telegram_value As String = ""
-
-                        telegram_value = "uh=" & uh _
+                        dataStr = "uh=" & uh _
                                 & "&inetid=" & inetid_value _
                                 & "&g=" & g_value _
                                 & "&u=" & u_value _
@@ -717,8 +715,6 @@ Public Class Umaca
                                 & "&uu=" & uu_value _
                                 & "&uzj=" & uzj_value _
                                 & p_value
-
-                        dataStr = telegram_value
                         dataByte = System.Text.Encoding.GetEncoding("euc-jp").GetBytes(dataStr)
 
                         url = "https://www.ipat.jra.go.jp/sp/umaca/pw_740_i.cgi"
@@ -780,7 +776,7 @@ Public Class Umaca
                             Else
                                 errMsg = "エラー発生(3):200以外のステータスが返りました。"
                                 lgc.LogFileWrite(errMsg)
-                                If RetryCount >= 2 Then Throw New BetException("9", CType((RetryCount - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
+                                If SoshinKai >= 2 Then Throw New BetException("9", CType((SoshinKai - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
                                 Throw New BetException("4", errMsg)
                             End If
 
@@ -792,14 +788,12 @@ Public Class Umaca
                         Throw
                     End Try
 
-                    _Lg.Tejun(5, "送信" & RetryCount.ToString & "回目")
+                    _Lg.Tejun(5, "送信" & SoshinKai.ToString & "回目")
 
                     '4回目送信（投票確認）
                     Try
 
-                        Dim telegram_value As String = ""
-
-                        telegram_value = "uh=" & uh _
+                        dataStr = "uh=" & uh _
                                 & "&inetid=" & inetid_value _
                                 & "&g=" & g_value _
                                 & "&u=" & u_value _
@@ -810,8 +804,6 @@ Public Class Umaca
                                 & "&t=" & Now.ToString("HHmmss") _
                                 & "&l=100&s=100" _
                                 & p_value
-
-                        dataStr = telegram_value
                         dataByte = System.Text.Encoding.GetEncoding("euc-jp").GetBytes(dataStr)
 
                         url = "https://www.ipat.jra.go.jp/sp/umaca/pw_741_i.cgi"
@@ -872,7 +864,7 @@ Public Class Umaca
                             Else
                                 errMsg = "エラー発生(3):200以外のステータスが返りました。"
                                 lgc.LogFileWrite(errMsg)
-                                If RetryCount >= 2 Then Throw New BetException("9", CType((RetryCount - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
+                                If SoshinKai >= 2 Then Throw New BetException("9", CType((SoshinKai - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
                                 Throw New BetException("4", errMsg)
                             End If
                         End Using
@@ -888,9 +880,7 @@ Public Class Umaca
                     '5回目送信（投票確定）
                     Try
 
-                        Dim telegram_value As String = ""
-
-                        telegram_value = "uh=" & uh _
+                        dataStr = "uh=" & uh _
                                & "&inetid=" & inetid_value _
                                & "&g=" & g_value _
                                & "&u=" & u_value _
@@ -901,8 +891,6 @@ Public Class Umaca
                                & "&t=" & t_value _
                                & "&l=" & buy_meisai_point & "&s=" & buy_meisai_point _
                                & p_value
-
-                        dataStr = telegram_value
                         dataByte = System.Text.Encoding.GetEncoding("euc-jp").GetBytes(dataStr)
 
                         url = "https://www.ipat.jra.go.jp/sp/umaca/pw_742_i.cgi"
@@ -929,14 +917,14 @@ Public Class Umaca
 
                                         If InStr(receiveStr, "受付番号") = 0 Then
                                             errMsg = "受付番号を確認できませんでした。"
-                                            Throw New BetException("9", CType((RetryCount - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
+                                            Throw New BetException("9", CType((SoshinKai - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
                                         End If
                                     End Using
                                 End Using
                             Else
                                 errMsg = "エラー発生(3):200以外のステータスが返りました。"
                                 lgc.LogFileWrite(errMsg)
-                                If RetryCount >= 2 Then Throw New BetException("9", CType((RetryCount - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
+                                If SoshinKai >= 2 Then Throw New BetException("9", CType((SoshinKai - 1) * _MaxBetMeisaiSu, String) & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & errMsg)
                                 Throw New BetException("4", errMsg)
                             End If
                         End Using
@@ -947,9 +935,9 @@ Public Class Umaca
                         Throw
                     End Try
 
-                    _Lg.Tejun(7, "送信" & RetryCount.ToString & "回目 " & buy_meisai_point.ToString("#,0") & "円 受付番号あり")
+                    _Lg.Tejun(7, "送信" & SoshinKai.ToString & "回目 " & buy_meisai_point.ToString("#,0") & "円 受付番号あり")
 
-                    If UBound(pKaime) <= _MaxBetMeisaiSu * RetryCount Then
+                    If UBound(pKaime) <= _MaxBetMeisaiSu * SoshinKai Then
 
                         Exit Do
 
@@ -987,8 +975,8 @@ Public Class Umaca
         Dim B_only_cnt As Integer = 0
         Dim C_only_cnt As Integer = 0
         Dim AandB_cnt As Integer = 0
-        Dim AandC_cnt As Integer = 0
         Dim BandC_cnt As Integer = 0
+        Dim AandC_cnt As Integer = 0
         Dim AandBandC_cnt As Integer = 0
 
         Dim P_cnt As Integer = 0     'p組（総和）
@@ -1009,22 +997,22 @@ Public Class Umaca
                 tensu = 1
             ElseIf pKaime.system = 1 Then
 
-                For intCountBoad As Integer = 1 To 8
+                For intCountBoard As Integer = 1 To 8
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                         P_cnt += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" Then
                         Q_cnt += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" Then
                         'PQ
                         PQ_cnt += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" AndAlso Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" AndAlso Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" AndAlso Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         PQR_cnt += 1
                     End If
 
@@ -1036,8 +1024,8 @@ Public Class Umaca
 
                 Uma_cnt = 0
 
-                For intCountBoad As Integer = 1 To 8
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                For intCountBoard As Integer = 1 To 8
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                         Uma_cnt += 1
                     End If
                 Next
@@ -1047,8 +1035,8 @@ Public Class Umaca
 
                 Uma_cnt = 0
 
-                For intCountBoad As Integer = 1 To 8
-                    If Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                For intCountBoard As Integer = 1 To 8
+                    If Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         Uma_cnt += 1
                     End If
                 Next
@@ -1081,38 +1069,38 @@ Public Class Umaca
                 Dim N6 As Integer = 0
                 Dim N7 As Integer = 0
 
-                For intCountBoad As Integer = 1 To 18
+                For intCountBoard As Integer = 1 To 18
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                         N1 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" Then
                         N2 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         N3 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" AndAlso
-                    Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" AndAlso
+                    Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         N5 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso
-                    Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" AndAlso
+                    Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         N6 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso
-                    Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" AndAlso
+                    Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" Then
                         N4 += 1
                     End If
 
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" AndAlso
-                       Mid(pKaime.kaimeKumi2, intCountBoad, 1) = "1" AndAlso
-                       Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" AndAlso
+                       Mid(pKaime.kaimeKumi2, intCountBoard, 1) = "1" AndAlso
+                       Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         N7 += 1
                     End If
                 Next
@@ -1121,8 +1109,8 @@ Public Class Umaca
                 B_only_cnt = N2 - N4 - N5 + N7
                 C_only_cnt = N3 - N5 - N6 + N7
                 AandB_cnt = N4 - N7
-                AandC_cnt = N5 - N7
-                BandC_cnt = N6 - N7
+                BandC_cnt = N5 - N7
+                AandC_cnt = N6 - N7
                 AandBandC_cnt = N7
 
                 If pKaime.kachishiki = 4 OrElse pKaime.kachishiki = 5 Then
@@ -1130,27 +1118,27 @@ Public Class Umaca
                 ElseIf pKaime.kachishiki = 6 Then
                     tensu = N1 * N2 - N4
                 ElseIf pKaime.kachishiki = 7 Then
-                    tensu = CInt(A_only_cnt * ((AandB_cnt + B_only_cnt) * (AandC_cnt + C_only_cnt + BandC_cnt + AandBandC_cnt) +
-                                       AandC_cnt * (C_only_cnt + BandC_cnt) +
-                                       AandBandC_cnt * (AandC_cnt + C_only_cnt + BandC_cnt) +
-                                       AandC_cnt * (AandC_cnt - 1) / 2 +
+                    tensu = CInt(A_only_cnt * ((AandB_cnt + B_only_cnt) * (BandC_cnt + C_only_cnt + AandC_cnt + AandBandC_cnt) +
+                                       BandC_cnt * (C_only_cnt + AandC_cnt) +
+                                       AandBandC_cnt * (BandC_cnt + C_only_cnt + AandC_cnt) +
+                                       BandC_cnt * (BandC_cnt - 1) / 2 +
                                        AandBandC_cnt * (AandBandC_cnt - 1) / 2) +
-                              AandB_cnt * (B_only_cnt * (AandC_cnt + C_only_cnt + BandC_cnt + AandBandC_cnt) +
-                                       AandC_cnt * (C_only_cnt + BandC_cnt + AandBandC_cnt) +
-                                       AandBandC_cnt * (C_only_cnt + BandC_cnt) +
-                                       AandC_cnt * (AandC_cnt - 1) / 2 +
+                              AandB_cnt * (B_only_cnt * (BandC_cnt + C_only_cnt + AandC_cnt + AandBandC_cnt) +
+                                       BandC_cnt * (C_only_cnt + AandC_cnt + AandBandC_cnt) +
+                                       AandBandC_cnt * (C_only_cnt + AandC_cnt) +
+                                       BandC_cnt * (BandC_cnt - 1) / 2 +
                                        AandBandC_cnt * (AandBandC_cnt - 1) / 2) +
-                              AandB_cnt * (AandB_cnt - 1) / 2 * (AandC_cnt + C_only_cnt + BandC_cnt + AandBandC_cnt) +
-                              BandC_cnt * (B_only_cnt * (AandC_cnt + C_only_cnt + AandBandC_cnt) +
-                                       AandC_cnt * (C_only_cnt + AandBandC_cnt) +
+                              AandB_cnt * (AandB_cnt - 1) / 2 * (BandC_cnt + C_only_cnt + AandC_cnt + AandBandC_cnt) +
+                              AandC_cnt * (B_only_cnt * (BandC_cnt + C_only_cnt + AandBandC_cnt) +
+                                       BandC_cnt * (C_only_cnt + AandBandC_cnt) +
                                        C_only_cnt * (AandB_cnt + AandBandC_cnt) +
-                                       AandC_cnt * (AandC_cnt - 1) / 2 +
+                                       BandC_cnt * (BandC_cnt - 1) / 2 +
                                        AandBandC_cnt * (AandBandC_cnt - 1) / 2) +
-                              BandC_cnt * (BandC_cnt - 1) / 2 * (AandB_cnt + B_only_cnt + AandC_cnt + AandBandC_cnt) +
-                              AandBandC_cnt * (B_only_cnt * (AandC_cnt + C_only_cnt) +
-                                       AandC_cnt * C_only_cnt +
-                                       AandC_cnt * (AandC_cnt - 1) / 2) +
-                              AandBandC_cnt * (AandBandC_cnt - 1) / 2 * (B_only_cnt + AandC_cnt + C_only_cnt) +
+                              AandC_cnt * (AandC_cnt - 1) / 2 * (AandB_cnt + B_only_cnt + BandC_cnt + AandBandC_cnt) +
+                              AandBandC_cnt * (B_only_cnt * (BandC_cnt + C_only_cnt) +
+                                       BandC_cnt * C_only_cnt +
+                                       BandC_cnt * (BandC_cnt - 1) / 2) +
+                              AandBandC_cnt * (AandBandC_cnt - 1) / 2 * (B_only_cnt + BandC_cnt + C_only_cnt) +
                               AandBandC_cnt * (AandBandC_cnt - 1) * (AandBandC_cnt - 2) / 6)
                 ElseIf pKaime.kachishiki = 8 Then
                     tensu = N1 * N2 * N3 - (N3 * N4 + N2 * N6 + N1 * N5) + N7 * 2
@@ -1160,8 +1148,8 @@ Public Class Umaca
 
                 Uma_cnt = 0
 
-                For intCountBoad As Integer = 1 To 18
-                    If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                For intCountBoard As Integer = 1 To 18
+                    If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                         Uma_cnt += 1
                     End If
                 Next
@@ -1180,8 +1168,8 @@ Public Class Umaca
 
                 Uma_cnt = 0
 
-                For intCountBoad As Integer = 1 To 18
-                    If Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                For intCountBoard As Integer = 1 To 18
+                    If Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                         Uma_cnt += 1
                     End If
                 Next
@@ -1222,11 +1210,11 @@ Public Class Umaca
 
                     Uma_cnt = 0
 
-                    For intCountBoad As Integer = 1 To 18
-                        If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                    For intCountBoard As Integer = 1 To 18
+                        If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                             L_cnt += 1
-                            For intCountBoad2 As Integer = 1 To 18
-                                If intCountBoad <> intCountBoad2 AndAlso Mid(pKaime.kaimeKumi3, intCountBoad2, 1) = "1" Then
+                            For intCountBoard2 As Integer = 1 To 18
+                                If intCountBoard <> intCountBoard2 AndAlso Mid(pKaime.kaimeKumi3, intCountBoard2, 1) = "1" Then
                                     Uma_cnt += 1
                                 End If
                             Next
@@ -1244,8 +1232,8 @@ Public Class Umaca
 
                     Uma_cnt = 0
 
-                    For intCountBoad As Integer = 1 To 18
-                        If Mid(pKaime.kaimeKumi3, intCountBoad, 1) = "1" Then
+                    For intCountBoard As Integer = 1 To 18
+                        If Mid(pKaime.kaimeKumi3, intCountBoard, 1) = "1" Then
                             Uma_cnt += 1
                         End If
                     Next
@@ -1257,11 +1245,11 @@ Public Class Umaca
 
                     tensu = 0
 
-                    For intCountBoad As Integer = 1 To 18
-                        If Mid(pKaime.kaimeKumi1, intCountBoad, 1) = "1" Then
+                    For intCountBoard As Integer = 1 To 18
+                        If Mid(pKaime.kaimeKumi1, intCountBoard, 1) = "1" Then
                             L_cnt += 1
-                            For intCountBoad2 As Integer = 1 To 18
-                                If intCountBoad <> intCountBoad2 AndAlso Mid(pKaime.kaimeKumi3, intCountBoad2, 1) = "1" Then
+                            For intCountBoard2 As Integer = 1 To 18
+                                If intCountBoard <> intCountBoard2 AndAlso Mid(pKaime.kaimeKumi3, intCountBoard2, 1) = "1" Then
                                     tensu += 1
                                 End If
                             Next
@@ -1477,9 +1465,7 @@ Public Class Umaca
                 '3回目
                 Try
 
-                    Dim telegram_value As String = ""
-
-                    telegram_value = "uh=" & uh _
+                    dataStr = "uh=" & uh _
                             & "&inetid=" & inetid _
                             & "&g=" & g _
                             & "&u=" & u _
@@ -1487,8 +1473,6 @@ Public Class Umaca
                             & "&uk=" & uk _
                             & "&uu=" & uu _
                             & "&uzj=" & uzj
-
-                    dataStr = telegram_value
                     dataByte = System.Text.Encoding.GetEncoding("euc-jp").GetBytes(dataStr)
 
                     url = "https://www.ipat.jra.go.jp/sp/umaca/pw_750_i.cgi"
@@ -1559,9 +1543,7 @@ Public Class Umaca
                 '取得したパラメータを送信
                 Try
 
-                    Dim telegram_value As String = ""
-
-                    telegram_value = "uh=" & uh _
+                    dataStr = "uh=" & uh _
                                 & "&inetid=" & inetid _
                                 & "&g=" & g _
                                 & "&u=" & u _
@@ -1569,8 +1551,6 @@ Public Class Umaca
                                 & "&uk=" & uk _
                                 & "&uu=" & uu _
                                 & "&uzj=" & uzj
-
-                    dataStr = telegram_value
                     dataByte = System.Text.Encoding.GetEncoding("euc-jp").GetBytes(dataStr)
 
                     url = "https://www.ipat.jra.go.jp/sp/umaca/pw_751_i.cgi"

@@ -775,16 +775,16 @@ Public Class KaimeCom
                     ' directly.
                     Case 2
                         '②累積回収率が指定された割合になるように金額を配分する
-                        Dim mShikinHaibunOption As Integer
+                        Dim mKasanFlg As Integer
                         Dim mRuisekiKaishuritsu As Decimal
-                        Dim mSikinHaibunOdds As Decimal
+                        Dim mShikinHaibunOdds As Decimal
                         Dim j As Integer
                         Dim mHaraimodoshiKin As Integer
 
-                        '配分後オッズの高い順に並べ替え
+                        '配分後オッズの低い順に並べ替え
                         pKaime = GetSortKaime(3, pKaime)
 
-                        mSikinHaibunOdds = 0
+                        mShikinHaibunOdds = 0
 
                         '配分後オッズを調整する
                         For i = 1 To UBound(pKaime)
@@ -801,14 +801,14 @@ Public Class KaimeCom
                             If pKaime(i).choseiatoKonyuOdds < 1 Then pKaime(i).choseiatoKonyuOdds = 1
                         Next i
 
-                        '配分後オッズの高い順に並べ替え
+                        '配分後オッズの低い順に並べ替え
                         pKaime = GetSortKaime(3, pKaime)
 
                         For i = 1 To UBound(pKaime)
-                            mSikinHaibunOdds = mSikinHaibunOdds + (1 / pKaime(i).choseiatoKonyuOdds)
+                            mShikinHaibunOdds = mShikinHaibunOdds + (1 / pKaime(i).choseiatoKonyuOdds)
                             ' Running combined return rate, truncated to a whole percent. Odds 2.0
                             ' then 4.0 give 1 / 0.5 = 200, then 1 / 0.75 = 133.
-                            If mSikinHaibunOdds <> 0 Then pKaime(i).ruisekiKaishuritsu = CInt(Math.Truncate((1 / mSikinHaibunOdds) * 100)) Else pKaime(i).ruisekiKaishuritsu = 0
+                            If mShikinHaibunOdds <> 0 Then pKaime(i).ruisekiKaishuritsu = CInt(Math.Truncate((1 / mShikinHaibunOdds) * 100)) Else pKaime(i).ruisekiKaishuritsu = 0
                         Next i
 
                         mRuisekiKaishuritsu = 0
@@ -820,24 +820,24 @@ Public Class KaimeCom
                                 ' Entries are in ascending adjusted-odds order, so the running sum
                                 ' only grows and the truncated rate only falls. The first entry
                                 ' below the threshold ends the prefix used for the combined odds.
-                                ' If even the first entry falls below, mSikinHaibunOdds keeps the
+                                ' If even the first entry falls below, mShikinHaibunOdds keeps the
                                 ' full sum from the loop above.
                                 If CInt(Math.Truncate((1 / mRuisekiKaishuritsu) * 100)) < pShikinHaibunCondition.method2OptionKaishuritsu Then
                                     '累積回収率が回収率オプション以下の場合
                                     Exit For
                                 End If
-                                mSikinHaibunOdds = mRuisekiKaishuritsu
+                                mShikinHaibunOdds = mRuisekiKaishuritsu
                             Next
                         End If
 
                         ' A combined inverse-odds sum below 1 means the entries together pay back
                         ' more than 100 percent. Only then can a stake split be sized for a
                         ' profit.
-                        If mSikinHaibunOdds <> 0 AndAlso ((1 / mSikinHaibunOdds) > 1) Then
+                        If mShikinHaibunOdds <> 0 AndAlso ((1 / mShikinHaibunOdds) > 1) Then
                             '配分後オッズの逆数（回収率）が１より大きい場合
 
                             '1倍の資金を求める
-                            mTotalKonyuKin = CInt((pShikinHaibunCondition.method2Sonkin + pShikinHaibunCondition.method2Rieki) / ((1 / mSikinHaibunOdds) - 1))
+                            mTotalKonyuKin = CInt((pShikinHaibunCondition.method2Sonkin + pShikinHaibunCondition.method2Rieki) / ((1 / mShikinHaibunOdds) - 1))
 
                             For i = 1 To UBound(pKaime)
                                 If pShikinHaibunCondition.method2Option = 1 Then
@@ -845,14 +845,14 @@ Public Class KaimeCom
                                     If Not (pKaime(i).ruisekiKaishuritsu < pShikinHaibunCondition.method2OptionKaishuritsu) Then
                                         '累積回収率オプション以下の場合
                                         ' 1倍の資金 * リスク度(回収率)の逆数 / 資金配分後オッズ逆数 の合計
-                                        pKaime(i).konyuKin = CInt(((mTotalKonyuKin / 100) * (1 / pKaime(i).choseiatoKonyuOdds) / mSikinHaibunOdds)) * 100
+                                        pKaime(i).konyuKin = CInt(((mTotalKonyuKin / 100) * (1 / pKaime(i).choseiatoKonyuOdds) / mShikinHaibunOdds)) * 100
                                     Else
                                         '平均金額を設定
                                         pKaime(i).konyuKin = pShikinHaibunCondition.method2OptionAveKin
                                     End If
                                 Else
                                     ' 1倍の資金 * リスク度(回収率)の逆数 / 資金配分後オッズ逆数 の合計
-                                    pKaime(i).konyuKin = CInt(((mTotalKonyuKin / 100) * (1 / pKaime(i).choseiatoKonyuOdds) / mSikinHaibunOdds)) * 100
+                                    pKaime(i).konyuKin = CInt(((mTotalKonyuKin / 100) * (1 / pKaime(i).choseiatoKonyuOdds) / mShikinHaibunOdds)) * 100
                                 End If
                                 pKaime(i).haraimodoshiKin = pKaime(i).haraimodoshiUnit * (pKaime(i).konyuKin / 100)
                             Next i
@@ -863,15 +863,15 @@ Public Class KaimeCom
                                 mTotalKonyuKin = mTotalKonyuKin + pKaime(j).konyuKin
                             Next j
 
-                            mShikinHaibunOption = 1
+                            mKasanFlg = 1
 
                             ' Adds 100 to the first qualifying entry whose payout at adjusted
                             ' odds, less the running total, is still short of loss plus profit. It
                             ' then scans again from the top, and ends only when a full pass makes
                             ' no change. Entries on the average amount are skipped but still count
                             ' in the total.
-                            While mShikinHaibunOption <> 0
-                                mShikinHaibunOption = 0
+                            While mKasanFlg <> 0
+                                mKasanFlg = 0
                                 For j = 1 To UBound(pKaime)
                                     If pShikinHaibunCondition.method2Option = 0 OrElse (pShikinHaibunCondition.method2Option = 1 AndAlso Not (pKaime(j).ruisekiKaishuritsu < pShikinHaibunCondition.method2OptionKaishuritsu)) Then
                                         '払戻額
@@ -882,7 +882,7 @@ Public Class KaimeCom
                                             ' Keeps mTotalKonyuKin equal to the sum of every
                                             ' konyuKin, so the next check sees the raised total.
                                             mTotalKonyuKin = mTotalKonyuKin + 100
-                                            mShikinHaibunOption = 1
+                                            mKasanFlg = 1
                                             Exit For
                                         End If
                                     End If
@@ -926,8 +926,8 @@ Public Class KaimeCom
                         '③指定された金額を配分する（払戻が同じになるように）
                         Dim mOdds As Decimal
                         Dim mMaxKonyuKin As Integer
-                        Dim mMaxHaraimodoshiYoteiTmp As Integer
-                        Dim mMaxHaraimodoshiYoteiIdx As Integer
+                        Dim mMinHaraimodoshiYotei As Integer
+                        Dim mMinHaraimodoshiYoteiIdx As Integer
 
                         mOdds = 0
 
@@ -985,29 +985,29 @@ Public Class KaimeCom
                             mMaxKonyuKin = pShikinHaibunCondition.method3Sogaku - mTotalKonyuKin
 
                             'まだ合計金額が指定額より一定以上低い場合、払戻額の最も小さい物から100円ずつ加算
-                            mMaxHaraimodoshiYoteiTmp = 0
-                            mMaxHaraimodoshiYoteiIdx = 0
+                            mMinHaraimodoshiYotei = 0
+                            mMinHaraimodoshiYoteiIdx = 0
 
                             ' Gives 100 at a time to the entry with the smallest
                             ' haraimodoshiYotei, which is based on unadjusted odds. Because the
                             ' test is "<=", the last of several tied entries is chosen.
                             While mMaxKonyuKin >= 100
-                                mMaxHaraimodoshiYoteiTmp = mMaxHaraimodoshiYotei2
-                                mMaxHaraimodoshiYoteiIdx = 0
+                                mMinHaraimodoshiYotei = mMaxHaraimodoshiYotei2
+                                mMinHaraimodoshiYoteiIdx = 0
 
                                 For i = 1 To UBound(pKaime)
-                                    If pKaime(i).haraimodoshiYotei <= mMaxHaraimodoshiYoteiTmp Then
-                                        mMaxHaraimodoshiYoteiTmp = pKaime(i).haraimodoshiYotei
-                                        mMaxHaraimodoshiYoteiIdx = i
+                                    If pKaime(i).haraimodoshiYotei <= mMinHaraimodoshiYotei Then
+                                        mMinHaraimodoshiYotei = pKaime(i).haraimodoshiYotei
+                                        mMinHaraimodoshiYoteiIdx = i
                                     End If
                                 Next
 
-                                If mMaxHaraimodoshiYoteiIdx <> 0 Then
-                                    pKaime(mMaxHaraimodoshiYoteiIdx).konyuKin = pKaime(mMaxHaraimodoshiYoteiIdx).konyuKin + 100
+                                If mMinHaraimodoshiYoteiIdx <> 0 Then
+                                    pKaime(mMinHaraimodoshiYoteiIdx).konyuKin = pKaime(mMinHaraimodoshiYoteiIdx).konyuKin + 100
                                     '払戻額
-                                    pKaime(mMaxHaraimodoshiYoteiIdx).haraimodoshiKin = pKaime(mMaxHaraimodoshiYoteiIdx).haraimodoshiUnit * (pKaime(mMaxHaraimodoshiYoteiIdx).konyuKin / 100)
-                                    pKaime(mMaxHaraimodoshiYoteiIdx).haraimodoshiYotei = pKaime(mMaxHaraimodoshiYoteiIdx).choseimaeKonyuOdds * pKaime(mMaxHaraimodoshiYoteiIdx).konyuKin
-                                    If pKaime(mMaxHaraimodoshiYoteiIdx).haraimodoshiYotei > mMaxHaraimodoshiYotei2 Then mMaxHaraimodoshiYotei2 = pKaime(mMaxHaraimodoshiYoteiIdx).haraimodoshiYotei
+                                    pKaime(mMinHaraimodoshiYoteiIdx).haraimodoshiKin = pKaime(mMinHaraimodoshiYoteiIdx).haraimodoshiUnit * (pKaime(mMinHaraimodoshiYoteiIdx).konyuKin / 100)
+                                    pKaime(mMinHaraimodoshiYoteiIdx).haraimodoshiYotei = pKaime(mMinHaraimodoshiYoteiIdx).choseimaeKonyuOdds * pKaime(mMinHaraimodoshiYoteiIdx).konyuKin
+                                    If pKaime(mMinHaraimodoshiYoteiIdx).haraimodoshiYotei > mMaxHaraimodoshiYotei2 Then mMaxHaraimodoshiYotei2 = pKaime(mMinHaraimodoshiYoteiIdx).haraimodoshiYotei
                                     mMaxKonyuKin = mMaxKonyuKin - 100
                                 End If
                             End While
@@ -1020,7 +1020,7 @@ Public Class KaimeCom
                         Dim mRatio As Decimal
                         Dim mKinTemp As Integer
                         Dim mTotalKonyuKin2 As Integer
-                        Dim mKonyuKinMin As Integer
+                        Dim mOddsMinIdx As Integer
 
                         'RoundingComオブジェクトの作成(金額を四捨五入するため)
                         mObjRounding = New RoundingCom
@@ -1046,7 +1046,7 @@ Public Class KaimeCom
                                 ' odds is chosen.
                                 If pKaime(i).choseiatoKonyuOdds <= mOddsMin Then
                                     mOddsMin = pKaime(i).choseiatoKonyuOdds
-                                    mKonyuKinMin = i
+                                    mOddsMinIdx = i
                                 End If
                             Next i
 
@@ -1055,7 +1055,7 @@ Public Class KaimeCom
                             ' mRatio is the total stake measured in units of the lowest-odds
                             ' stake. Each other stake is that stake times mOddsMin / its odds.
                             For i = 1 To UBound(pKaime)
-                                If i <> mKonyuKinMin Then
+                                If i <> mOddsMinIdx Then
                                     mRatio = mRatio + (mOddsMin / pKaime(i).choseiatoKonyuOdds)
                                 End If
                             Next i
@@ -1071,7 +1071,7 @@ Public Class KaimeCom
                                 mTotalKonyuKin2 = mObjRounding.GetBetMarumekin(1, mTotalKonyuKin2)
 
                                 For i = 1 To UBound(pKaime)
-                                    If i = mKonyuKinMin Then
+                                    If i = mOddsMinIdx Then
                                         '最小オッズの場合
                                         pKaime(i).konyuKin = mTotalKonyuKin2
                                     Else

@@ -1276,9 +1276,9 @@ Public Class IPAT
                     HWR.Timeout = 10000
                     HWR.ContentType = "application/json"
                     HWR.ContentLength = ByteData.Length
-                    Dim StrReader As System.IO.Stream = HWR.GetRequestStream()
-                    StrReader.Write(ByteData, 0, ByteData.Length)
-                    StrReader.Close()
+                    Dim ReqStream As System.IO.Stream = HWR.GetRequestStream()
+                    ReqStream.Write(ByteData, 0, ByteData.Length)
+                    ReqStream.Close()
                     ' GetResponse throws WebException for 4xx and 5xx statuses and follows
                     ' redirects by itself, so the non-200 branch only sees other success codes.
                     Using Wr = DirectCast(HWR.GetResponse, HttpWebResponse)
@@ -1340,9 +1340,9 @@ Public Class IPAT
                     TargetHWR.Timeout = 10000
                     TargetHWR.ContentType = "application/json"
                     TargetHWR.ContentLength = ByteData2.Length
-                    Dim TargetStrReader As System.IO.Stream = TargetHWR.GetRequestStream()
-                    TargetStrReader.Write(ByteData2, 0, ByteData2.Length)
-                    TargetStrReader.Close()
+                    Dim TargetReqStream As System.IO.Stream = TargetHWR.GetRequestStream()
+                    TargetReqStream.Write(ByteData2, 0, ByteData2.Length)
+                    TargetReqStream.Close()
                     Using TargetWr = DirectCast(TargetHWR.GetResponse, HttpWebResponse)
                         Dim TargetRc As HttpStatusCode = TargetWr.StatusCode
                         If TargetRc = 200 Then 'OKの場合
@@ -1415,9 +1415,9 @@ Public Class IPAT
                     TargetHWR3.Timeout = 10000
                     TargetHWR3.ContentType = "application/json"
                     TargetHWR3.ContentLength = ByteData3.Length
-                    Dim TargetStrReader3 As System.IO.Stream = TargetHWR3.GetRequestStream()
-                    TargetStrReader3.Write(ByteData3, 0, ByteData3.Length)
-                    TargetStrReader3.Close()
+                    Dim TargetReqStream3 As System.IO.Stream = TargetHWR3.GetRequestStream()
+                    TargetReqStream3.Write(ByteData3, 0, ByteData3.Length)
+                    TargetReqStream3.Close()
                     Using TargetWr3 = DirectCast(TargetHWR3.GetResponse, HttpWebResponse)
                         Dim TargetRc3 As HttpStatusCode = TargetWr3.StatusCode
                         If TargetRc3 = 200 Then 'OKの場合
@@ -1531,9 +1531,9 @@ Public Class IPAT
             HWR.Timeout = 10000
             HWR.ContentType = "application/json"
             HWR.ContentLength = ByteData.Length
-            Dim StrReader As System.IO.Stream = HWR.GetRequestStream()
-            StrReader.Write(ByteData, 0, ByteData.Length)
-            StrReader.Close()
+            Dim ReqStream As System.IO.Stream = HWR.GetRequestStream()
+            ReqStream.Write(ByteData, 0, ByteData.Length)
+            ReqStream.Close()
             Using Wr = DirectCast(HWR.GetResponse, HttpWebResponse)
                 Dim rc As HttpStatusCode = Wr.StatusCode
                 If rc = 200 Then 'OKの場合
@@ -1575,9 +1575,9 @@ Public Class IPAT
             TargetHWR.Timeout = 20000
             TargetHWR.ContentType = "application/json"
             TargetHWR.ContentLength = ByteData2.Length
-            Dim TargetStrReader As System.IO.Stream = TargetHWR.GetRequestStream()
-            TargetStrReader.Write(ByteData2, 0, ByteData2.Length)
-            TargetStrReader.Close()
+            Dim TargetReqStream As System.IO.Stream = TargetHWR.GetRequestStream()
+            TargetReqStream.Write(ByteData2, 0, ByteData2.Length)
+            TargetReqStream.Close()
             Using TargetWr = DirectCast(TargetHWR.GetResponse, HttpWebResponse)
                 Dim TargetRc As HttpStatusCode = TargetWr.StatusCode
                 If TargetRc = 200 Then 'OKの場合
@@ -1630,9 +1630,9 @@ Public Class IPAT
             TargetHWR3.Timeout = 20000
             TargetHWR3.ContentType = "application/json"
             TargetHWR3.ContentLength = ByteData3.Length
-            Dim TargetStrReader3 As System.IO.Stream = TargetHWR3.GetRequestStream()
-            TargetStrReader3.Write(ByteData3, 0, ByteData3.Length)
-            TargetStrReader3.Close()
+            Dim TargetReqStream3 As System.IO.Stream = TargetHWR3.GetRequestStream()
+            TargetReqStream3.Write(ByteData3, 0, ByteData3.Length)
+            TargetReqStream3.Close()
             Using TargetWr3 = DirectCast(TargetHWR3.GetResponse, HttpWebResponse)
                 Dim TargetRc3 As HttpStatusCode = TargetWr3.StatusCode
                 If TargetRc3 = 200 Then 'OKの場合
@@ -1791,7 +1791,6 @@ Public Class IPAT
                         End Try
                     Loop
 
-                    Dim Kekka As String = ""
                     Dim LimitDateTime = Now.AddMilliseconds(2000)
 
                     ' The payment button opens a new window. The loop waits up to 2 seconds for
@@ -1799,8 +1798,7 @@ Public Class IPAT
                     While _Driver1.WindowHandles.Count < 2
 
                         If Now > LimitDateTime Then
-                            Kekka = "タイムアウトになりました。"
-                            Throw New Exception(Kekka)
+                            Throw New Exception("タイムアウトになりました。")
                         End If
                         System.Threading.Thread.Sleep(10)
                         Application.DoEvents()
@@ -1864,9 +1862,9 @@ Public Class IPAT
                                          Try
                                              ' Only Enabled is checked for input fields, not
                                              ' Displayed.
-                                             Dim NyuukinZaku = _Driver1.FindElement(By.Id("NYUKIN_ID"))
-                                             If NyuukinZaku.Enabled Then
-                                                 NyuukinZaku.SendKeys(pNyukinGaku.ToString)
+                                             Dim NyukinGaku = _Driver1.FindElement(By.Id("NYUKIN_ID"))
+                                             If NyukinGaku.Enabled Then
+                                                 NyukinGaku.SendKeys(pNyukinGaku.ToString)
                                              Else
                                                  Throw New BetException("ERROR", "入金額のセットに失敗しました")
 
@@ -2227,15 +2225,13 @@ Public Class IPAT
                         End Try
                     Loop
 
-                    Dim Kekka As String = ""
                     Dim LimitDateTime = Now.AddMilliseconds(2000)
 
                     ' Same 2-second wait for the second window as in NyukinShori.
                     While _Driver1.WindowHandles.Count < 2
 
                         If Now > LimitDateTime Then
-                            Kekka = "タイムアウトになりました。"
-                            Throw New Exception(Kekka)
+                            Throw New Exception("タイムアウトになりました。")
                         End If
                         System.Threading.Thread.Sleep(10)
                         Application.DoEvents()
@@ -2881,7 +2877,7 @@ Public Class IPAT
             Next
 
             Dim Total As Long = 0
-            Dim TohyoKbn As Integer = 0
+            Dim TohyoSu As Integer = 0
             For ir = 1 To UBound(pKaime)
                 ' Rows with no amount or no combinations are skipped, not rejected. konyuKin is
                 ' capped per point, and Total sums konyuKinTotal, the amount of each row.
@@ -2893,14 +2889,14 @@ Public Class IPAT
                         Log.LogFileWrite(Kekka)
                         Throw New BetException("4", Kekka)
                     End If
-                    TohyoKbn += 1
+                    TohyoSu += 1
                     Total += pKaime(ir).konyuKinTotal
                 End If
             Next
 
             ' If every row was skipped nothing would be sent, so this counts as an error rather
             ' than an empty success.
-            If TohyoKbn = 0 Then
+            If TohyoSu = 0 Then
                 Kekka = "買目の購入金額が全て０円です。"
                 Log.LogFileWrite(Kekka)
                 Throw New BetException("4", Kekka)
@@ -3077,9 +3073,9 @@ Public Class IPAT
                     HWR.Timeout = 10000
                     HWR.ContentType = "application/json"
                     HWR.ContentLength = ByteData.Length
-                    Dim StrReader As System.IO.Stream = HWR.GetRequestStream()
-                    StrReader.Write(ByteData, 0, ByteData.Length)
-                    StrReader.Close()
+                    Dim ReqStream As System.IO.Stream = HWR.GetRequestStream()
+                    ReqStream.Write(ByteData, 0, ByteData.Length)
+                    ReqStream.Close()
                     Using Wr = DirectCast(HWR.GetResponse, HttpWebResponse)
                         Dim rc As HttpStatusCode = Wr.StatusCode
                         If rc = 200 Then 'OKの場合
@@ -3129,9 +3125,9 @@ Public Class IPAT
                     TargetHWR.Timeout = 10000
                     TargetHWR.ContentType = "application/json"
                     TargetHWR.ContentLength = ByteData2.Length
-                    Dim TargetStrReader As System.IO.Stream = TargetHWR.GetRequestStream()
-                    TargetStrReader.Write(ByteData2, 0, ByteData2.Length)
-                    TargetStrReader.Close()
+                    Dim TargetReqStream As System.IO.Stream = TargetHWR.GetRequestStream()
+                    TargetReqStream.Write(ByteData2, 0, ByteData2.Length)
+                    TargetReqStream.Close()
                     Using TargetWr = DirectCast(TargetHWR.GetResponse, HttpWebResponse)
                         Dim TargetRc As HttpStatusCode = TargetWr.StatusCode
                         If TargetRc = 200 Then 'OKの場合
@@ -3182,12 +3178,12 @@ Public Class IPAT
                     Dim InData3 As String = ""
 
                     Dim hks As Integer
-                    ' CountInno is the 1-based batch number.
-                    Dim CountInno As Integer = 0
+                    ' SoshinKai is the 1-based batch number.
+                    Dim SoshinKai As Integer = 0
                     .Value += 1
                     Application.DoEvents()
                     Do
-                        CountInno += 1
+                        SoshinKai += 1
 
                         ' hk and InData3 restart for each batch, so tinp covers only the rows
                         ' packed into this request.
@@ -3218,8 +3214,8 @@ Public Class IPAT
                                                 hkmKin1 = hkmKin1 + Int64.Parse(a(CInt(pKaime(hkm).kaime)), Globalization.NumberStyles.HexNumber)
                                             Else
                                                 Kekka = "買目の投票方式が対応していません。"
-                                                If CountInno >= 2 Then
-                                                    Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                If SoshinKai >= 2 Then
+                                                    Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                 Else
                                                     Throw New BetException("4", Kekka)
                                                 End If
@@ -3568,7 +3564,7 @@ Public Class IPAT
                                 ' Second and later batches wait about one second inside the lock
                                 ' before sending, so consecutive requests are at least that far
                                 ' apart.
-                                If CountInno >= 2 Then
+                                If SoshinKai >= 2 Then
                                     Call TimeWaitShori(1000)
                                 End If
                                 Dim InData4 As String = ""
@@ -3590,9 +3586,9 @@ Public Class IPAT
                                 TargetHWR4.Timeout = 10000
                                 TargetHWR4.ContentType = "application/json"
                                 TargetHWR4.ContentLength = ByteData4.Length
-                                Dim TargetStrReader4 As System.IO.Stream = TargetHWR4.GetRequestStream()
-                                TargetStrReader4.Write(ByteData4, 0, ByteData4.Length)
-                                TargetStrReader4.Close()
+                                Dim TargetReqStream4 As System.IO.Stream = TargetHWR4.GetRequestStream()
+                                TargetReqStream4.Write(ByteData4, 0, ByteData4.Length)
+                                TargetReqStream4.Close()
                                 Using TargetWr4 = DirectCast(TargetHWR4.GetResponse, HttpWebResponse)
                                     Dim TargetRc4 As HttpStatusCode = TargetWr4.StatusCode
                                     If TargetRc4 = 200 Then 'OKの場合
@@ -3608,9 +3604,9 @@ Public Class IPAT
                                                     ' gets tohyoFlg = 1, including rows that went out as
                                                     ' empty slots. Batch 2, for example, covers indexes
                                                     ' 256 to 510.
-                                                    For yoy As Integer = (1 + _MaxBetMeisaiSu * (CountInno - 1)) To _MaxBetMeisaiSu * CountInno
-                                                        If yoy <= UBound(pKaime) Then
-                                                            pKaime(yoy).tohyoFlg = 1
+                                                    For kaimeIdx As Integer = (1 + _MaxBetMeisaiSu * (SoshinKai - 1)) To _MaxBetMeisaiSu * SoshinKai
+                                                        If kaimeIdx <= UBound(pKaime) Then
+                                                            pKaime(kaimeIdx).tohyoFlg = 1
                                                         End If
                                                     Next
                                                 Else
@@ -3619,12 +3615,12 @@ Public Class IPAT
                                                         Log.LogFileWrite(Kekka)
                                                         ' From the second batch on, earlier batches were
                                                         ' already accepted. The error therefore carries code
-                                                        ' "9" and reports (CountInno - 1) * _MaxBetMeisaiSu
+                                                        ' "9" and reports (SoshinKai - 1) * _MaxBetMeisaiSu
                                                         ' rows as done; a failure in batch 3 of 600 rows
                                                         ' reads "510件/600件". A failure in the first batch
                                                         ' uses code "4".
-                                                        If CountInno >= 2 Then
-                                                            Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                        If SoshinKai >= 2 Then
+                                                            Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                         Else
                                                             Throw New BetException("4", Kekka)
                                                         End If
@@ -3633,24 +3629,24 @@ Public Class IPAT
                                                     ElseIf erc = "029" Then    '投票ボタンクリック後の結果が、「取り消しまたは締め切りのため、全ての投票が受け付けられませんでした。」
                                                         Kekka = "取り消しまたは締め切りのため、全ての投票が受け付けられませんでした。"
                                                         Log.LogFileWrite(Kekka)
-                                                        If CountInno >= 2 Then
-                                                            Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                        If SoshinKai >= 2 Then
+                                                            Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                         Else
                                                             Throw New BetException("4", Kekka)
                                                         End If
                                                     ElseIf erc = "073" Then
                                                         Kekka = "購入限度額を超えました。"
                                                         Log.LogFileWrite(Kekka)
-                                                        If CountInno >= 2 Then
-                                                            Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                        If SoshinKai >= 2 Then
+                                                            Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                         Else
                                                             Throw New BetException("4", Kekka)
                                                         End If
                                                     Else
                                                         Kekka = "エラー発生(3):" & erc & erm
                                                         Log.LogFileWrite(Kekka)
-                                                        If CountInno >= 2 Then
-                                                            Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                        If SoshinKai >= 2 Then
+                                                            Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                         Else
                                                             Throw New BetException("4", Kekka)
                                                         End If
@@ -3660,8 +3656,8 @@ Public Class IPAT
                                             Else
                                                 Kekka = "エラー発生(3):jsonが取得できませんでした。"
                                                 Log.LogFileWrite(Kekka)
-                                                If CountInno >= 2 Then
-                                                    Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                                If SoshinKai >= 2 Then
+                                                    Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                                 Else
                                                     Throw New BetException("4", Kekka)
                                                 End If
@@ -3672,8 +3668,8 @@ Public Class IPAT
                                     Else
                                         Kekka = "エラー発生(3):200以外のステータスが返りました。"
                                         Log.LogFileWrite(Kekka)
-                                        If CountInno >= 2 Then
-                                            Throw New BetException("9", (CountInno - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
+                                        If SoshinKai >= 2 Then
+                                            Throw New BetException("9", (SoshinKai - 1) * _MaxBetMeisaiSu & "件/" & UBound(pKaime) & "件の投票は完了しましたが、残りの投票は以下の理由により途中で失敗しました。" & vbCrLf & Kekka)
                                         Else
                                             Throw New BetException("4", Kekka)
                                         End If
@@ -3691,11 +3687,11 @@ Public Class IPAT
 
 
                         ' Logged after each accepted batch, together with that batch's tinp total.
-                        _Lg.Tejun(5, "送信" & CountInno.ToString & "回目 " & hk.ToString("#,0") & "円 受付OK")
+                        _Lg.Tejun(5, "送信" & SoshinKai.ToString & "回目 " & hk.ToString("#,0") & "円 受付OK")
 
                         ' Stop once the slots sent cover every row. With 255 rows one request is
                         ' enough; with 256, a second request carries a single row.
-                        If UBound(pKaime) <= _MaxBetMeisaiSu * CountInno Then
+                        If UBound(pKaime) <= _MaxBetMeisaiSu * SoshinKai Then
                             Exit Do
                         End If
 

@@ -951,8 +951,8 @@ Public Class Smappy
             newForm.StartPosition = FormStartPosition.CenterScreen
             newForm.Text = "スマッピー"
             newForm.ShowIcon = False
-            newForm.Height = 700
-            newForm.Width = 1000
+            newForm.Height = HEIGHT_FORM
+            newForm.Width = WIDTH_FORM
             newForm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
             newForm.MaximizeBox = False
             dummyForm.ShowIcon = True
@@ -992,10 +992,10 @@ Public Class Smappy
   ''' wait.
   ''' </summary>
   Private Sub TimeWaitShori(ByVal pMiriByo As Integer)
-    Dim startDateTime As DateTime = Now.AddMilliseconds(pMiriByo)
+    Dim limitTime As DateTime = Now.AddMilliseconds(pMiriByo)
     While True
       System.Windows.Forms.Application.DoEvents()
-      If Now > startDateTime Then
+      If Now > limitTime Then
         Exit While
       End If
     End While

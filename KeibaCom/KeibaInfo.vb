@@ -1131,13 +1131,13 @@ Public Class KeibaInfo
 
         GetKachishikiNo = 0 '不正な場合
 
-        Dim lkachikiName As String = pKachishikiName.Replace(Chr(9), "").Replace(" ", "").Replace("　", "")
+        Dim lKachishikiName As String = pKachishikiName.Replace(Chr(9), "").Replace(" ", "").Replace("　", "")
 
         Try
 
             ' Several spellings are accepted for one bet: half-width ﾜｲﾄﾞ, and 連複/連単 with a
             ' full-width, half-width or kanji three. Unknown names give 0.
-            Select Case lkachikiName
+            Select Case lKachishikiName
                 Case "単勝"
                     GetKachishikiNo = 1
                 Case "複勝"

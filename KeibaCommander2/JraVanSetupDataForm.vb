@@ -292,8 +292,9 @@ Friend Class JraVanSetupDataForm
 
 
     ''' <summary>
-    ''' Fetches the YSCH kind into SCHEDULE. Unlike the other kinds, it first deletes the rows from
-    ''' the from-time's year onward and always refetches from 1 January of that year.
+    ''' Fetches the YSCH kind into SCHEDULE. Unlike the other kinds, it always refetches from
+    ''' 1 January of the from-time's year and, once the download has finished, deletes the rows
+    ''' from that year onward before reading.
     ''' CreateScheduleDaigaeData then runs after a complete read.
     ''' </summary>
     Private Sub GetJraVanDataYSCH()
@@ -327,18 +328,6 @@ Friend Class JraVanSetupDataForm
 
                 OrgFName = ""
 
-                Using conDelete As SQLiteConnection = DBManager.GetConnectDB
-                    ' Removes SCHEDULE rows for the from-time's year and every later year. The
-                    ' next step rewinds the from-time to 1 January of that same year so those rows
-                    ' are fetched again. Kaisaibiyyyy is compared with a four-character year
-                    ' string.
-                    wDeleSQL.Append("DELETE FROM SCHEDULE WHERE Kaisaibiyyyy >= @Kaisaibiyyyy")
-                    Using cmd As SQLiteCommand = conDelete.CreateCommand
-                        cmd.CommandText = wDeleSQL.ToString
-                        cmd.Parameters.AddWithValue("@Kaisaibiyyyy", Mid(iFromTime, 1, 4))
-                        cmd.ExecuteNonQuery()
-                    End Using
-                End Using
                 ' Only the year is kept, followed by "0101000000", giving a 14-character from-time
                 ' at 00:00:00 on 1 January. A LastTime starting with year Y is sent as Y &
                 ' "0101000000" whatever month, day and time it held.
@@ -472,6 +461,19 @@ Friend Class JraVanSetupDataForm
                         mutex.ReleaseMutex()
                     End Try
 
+                End Using
+
+                Using conDelete As SQLiteConnection = DBManager.GetConnectDB
+                    ' Removes SCHEDULE rows for the from-time's year and every later year, once
+                    ' the download has finished, as the from-time was rewound to 1 January of that
+                    ' same year so those rows are read again below. Kaisaibiyyyy is compared with a
+                    ' four-character year string.
+                    wDeleSQL.Append("DELETE FROM SCHEDULE WHERE Kaisaibiyyyy >= @Kaisaibiyyyy")
+                    Using cmd As SQLiteCommand = conDelete.CreateCommand
+                        cmd.CommandText = wDeleSQL.ToString
+                        cmd.Parameters.AddWithValue("@Kaisaibiyyyy", Mid(iFromTime, 1, 4))
+                        cmd.ExecuteNonQuery()
+                    End Using
                 End Using
 
                 ' Hidden before reading starts. During the read phase progress shows only through

@@ -188,6 +188,10 @@ Public Class DataLoadTests
         WithSavePath(
             Sub()
                 Using f = OpenMain()
+                    ' nothing on file yet: the stored schedule stays
+                    Answer(AddressOf SetupFrom20231231)
+                    f.ToolStripButtonDBUpdate.PerformClick()
+                    Assert.Equal(2, Count("SCHEDULE"))
                     PlaceStoredData()
                     ' a later file deletes race 05-03 and runner 03 of race 05-01
                     Place("data/RACE_20240102120000.txt", RA("0", "05", "03", "2358", ""), SE("05", "01", "03", "0"))
